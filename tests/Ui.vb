@@ -23,7 +23,10 @@ Friend Module Ui
 
     ''' <summary>Settings back to their defaults, so no test sees what another one saved.</summary>
     Friend Sub SettingsPorDefecto()
-        AvisosPro.My.Settings.Reset()
+        ' Mono's Settings.Reset stores empty values, so each default is set by hand.
+        For Each p As Configuration.SettingsProperty In AvisosPro.My.Settings.Properties
+            AvisosPro.My.Settings(p.Name) = ComponentModel.TypeDescriptor.GetConverter(p.PropertyType).ConvertFromInvariantString(CStr(p.DefaultValue))
+        Next
     End Sub
 
 End Module
