@@ -182,7 +182,7 @@ Namespace NAudio.Wave
 
         Private Sub PlayLoop()
             Dim format As WaveFormat = _provider.WaveFormat
-            Dim buffer(Math.Max(format.BlockAlign, format.AverageBytesPerSecond \ 20 \ format.BlockAlign * format.BlockAlign) - 1) As Byte
+            Dim buffer(Math.Max(format.BlockAlign, (format.AverageBytesPerSecond \ 20 \ format.BlockAlign) * format.BlockAlign) - 1) As Byte
             Dim writer As WaveFileWriter = OpenOutputFile(format)
             Dim failure As Exception = Nothing
             Dim clock As Stopwatch = Stopwatch.StartNew()

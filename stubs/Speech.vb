@@ -76,8 +76,10 @@ Namespace System.Speech.Synthesis
 
         Public Sub New()
             Dim all As List(Of VoiceInfo) = InstalledVoiceInfos()
-            Voice = If(all.FirstOrDefault(Function(v) v.Culture.Name.Equals(CultureInfo.CurrentUICulture.Name, StringComparison.OrdinalIgnoreCase)),
-                       If(all.FirstOrDefault(Function(v) v.Id = "en"), all.FirstOrDefault()))
+            ' The voice of the user's language, else espeak-ng's default voice.
+            Dim language As String = CultureInfo.CurrentUICulture.Name
+            Voice = If(all.FirstOrDefault(Function(v) language <> "" AndAlso v.Culture.Name.Equals(language, StringComparison.OrdinalIgnoreCase)),
+                       If(all.FirstOrDefault(Function(v) v.Id = "en-gb"), all.FirstOrDefault()))
         End Sub
 
         Public ReadOnly Property Voice As VoiceInfo
@@ -201,13 +203,18 @@ Namespace System.Speech.Synthesis
                     If generation <> _generation Then Return
                     _device = New WaveOutEvent()
                 End SyncLock
-                AddHandler _device.PlaybackStopped, Sub(s, e) done.Set()
+                Dim failure As Exception = Nothing
+                AddHandler _device.PlaybackStopped, Sub(s, e)
+                                                        failure = e.Exception
+                                                        done.Set()
+                                                    End Sub
                 _device.Init(reader)
                 _device.Play()
                 done.WaitOne()
                 SyncLock _gate
                     _device = Nothing
                 End SyncLock
+                If failure IsNot Nothing Then Throw failure
             End Using
         End Sub
 
