@@ -32,17 +32,17 @@ Namespace NAudio.Wave
 
         Public Overrides ReadOnly Property Length As Long
             Get
-                Return _source.Length \ _source.WaveFormat.BlockAlign * WaveFormat.BlockAlign
+                Return (_source.Length \ _source.WaveFormat.BlockAlign) * WaveFormat.BlockAlign
             End Get
         End Property
 
         Public Overrides Property Position As Long
             Get
-                Return _source.Position \ _source.WaveFormat.BlockAlign * WaveFormat.BlockAlign
+                Return (_source.Position \ _source.WaveFormat.BlockAlign) * WaveFormat.BlockAlign
             End Get
             Set(value As Long)
                 SyncLock _lock
-                    _source.Position = value \ WaveFormat.BlockAlign * _source.WaveFormat.BlockAlign
+                    _source.Position = (value \ WaveFormat.BlockAlign) * _source.WaveFormat.BlockAlign
                 End SyncLock
             End Set
         End Property

@@ -3,9 +3,6 @@
 ''' <summary>Runs the message loop for the forms under test, and answers their message boxes.</summary>
 Friend Module Ui
 
-    ''' <summary>Texts of the message boxes closed while pumping.</summary>
-    Friend ReadOnly Property Mensajes As New List(Of String)
-
     ''' <summary>Pumps messages until the condition holds or the time runs out.</summary>
     Friend Function Esperar(condicion As Func(Of Boolean), Optional milisegundos As Integer = 5000) As Boolean
         Dim limite As Date = Date.Now.AddMilliseconds(milisegundos)
@@ -29,7 +26,62 @@ Friend Module Ui
         Next
     End Sub
 
+    ''' <summary>The events Form1 schedules, to put one at the current minute.</summary>
+    Friend Function EventosDe(f As AvisosPro.Form1) As List(Of AvisosPro.Eventos)
+        Return CType(GetType(AvisosPro.Form1).GetField("_listaEventos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), List(Of AvisosPro.Eventos))
+    End Function
+
+    ''' <summary>The current minute, at least five seconds before it ends.</summary>
+    Friend Function MinutoActual() As TimeSpan
+        If Date.Now.Second >= 55 Then Pump((61 - Date.Now.Second) * 1000)
+        Return New TimeSpan(Date.Now.Hour, Date.Now.Minute, 0)
+    End Function
+
+    ''' <summary>A new empty folder for the sound device's output (AUDIO_OUT).</summary>
+    Friend Function SalidaDeAudio() As String
+        Dim carpeta As String = Path.Combine(Path.GetTempPath(), "avisos-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("AUDIO_OUT", carpeta)
+        Return carpeta
+    End Function
+
+    ''' <summary>Lengths in seconds of what the device played, in order.</summary>
+    Friend Function Reproducidos(carpeta As String) As Double()
+        If Not Directory.Exists(carpeta) Then Return New Double() {}
+        Return Directory.GetFiles(carpeta, "*.wav").OrderBy(Function(a) a).Select(
+            Function(a)
+                Using r As New NAudio.Wave.WaveFileReader(a)
+                    Return r.TotalTime.TotalSeconds
+                End Using
+            End Function).ToArray()
+    End Function
+
 End Module
+
+''' <summary>Closes the message boxes that open while it lives, keeping their texts.</summary>
+Friend Class Mensajes
+    Implements IDisposable
+
+    Public ReadOnly Textos As New List(Of String)
+    Private WithEvents _timer As New Timer With {.Interval = 50}
+
+    Public Sub New()
+        _timer.Start()
+    End Sub
+
+    Private Sub Cerrar(sender As Object, e As EventArgs) Handles _timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Textos.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _timer.Dispose()
+    End Sub
+
+End Class
 
 ''' <summary>
 ''' The program reads its demo template and sounds beside its executable (Application.StartupPath);
