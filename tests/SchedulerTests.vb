@@ -50,4 +50,25 @@ Public Class SchedulerTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MusicPlayingIsLoweredUnderAnEventAndRestoredAfterIt()
+        SettingsPorDefecto()
+        AvisosPro.My.Settings.LastPlaylistPaths = Cancion("musica.wav", 40)
+        Using datos As New DatosJuntoAlHost(), mensajes As New Mensajes(), f As New AvisosPro.Form1()
+            f.Show()
+            f.ReproductorMP3ToolStripMenuItem.PerformClick()
+            Pump(200)
+            Dim p As AvisosPro.FormReproductorMP3 = Application.OpenForms.OfType(Of AvisosPro.FormReproductorMP3)().Single()
+            p.btnReproducir.PerformClick()
+            Dim bajo As Boolean = False
+            AddHandler p.tbVolumen.ValueChanged, Sub() bajo = bajo OrElse (p.tbVolumen.Value = 10 AndAlso Not f.pnlAvisoCompleto.Visible)
+            Dim tocados As Double() = Anunciar(f, Path.Combine(Application.StartupPath, "Audios", "aviso.wav"))
+            Assert.True(bajo, "lowered to 10 before the event starts")
+            Assert.Equal(2, tocados.Length)
+            Assert.True(Esperar(Function() p.tbVolumen.Value = 50, 3000))
+            p.Close()
+            f.Close()
+        End Using
+    End Sub
+
 End Class

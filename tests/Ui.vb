@@ -55,6 +55,18 @@ Friend Module Ui
             End Function).ToArray()
     End Function
 
+    Private ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "avisos-canciones")
+
+    ''' <summary>A silent .wav of the given length, as a song for the player.</summary>
+    Friend Function Cancion(nombre As String, segundos As Integer) As String
+        Directory.CreateDirectory(Carpeta)
+        Dim ruta As String = Path.Combine(Carpeta, nombre)
+        Using w As New NAudio.Wave.WaveFileWriter(ruta, New NAudio.Wave.WaveFormat(8000, 16, 1))
+            w.Write(New Byte(16000 * segundos - 1) {}, 0, 16000 * segundos)
+        End Using
+        Return ruta
+    End Function
+
 End Module
 
 ''' <summary>Closes the message boxes that open while it lives, keeping their texts.</summary>
