@@ -3,7 +3,7 @@ Imports AvisosPro
 Public Class PlayerTests
 
     ''' <summary>Opens the player in demo mode, on the given playlist or the saved one; its trial notice is closed.</summary>
-    Private Shared Function Abrir(mensajes As Mensajes, ParamArray canciones As String()) As FormReproductorMP3
+    Private Shared Function Abrir(mensajes As Guion, ParamArray canciones As String()) As FormReproductorMP3
         If canciones.Length > 0 Then AvisosPro.My.Settings.LastPlaylistPaths = String.Join(Environment.NewLine, canciones)
         Dim p As New FormReproductorMP3(False)
         p.Show()
@@ -25,7 +25,7 @@ Public Class PlayerTests
         Dim salida As String = SalidaDeAudio()
         Dim largo As String = Cancion("largo.wav", 40)
         Dim corto As String = Cancion("corto.wav", 1)
-        Using mensajes As New Mensajes(), p As FormReproductorMP3 = Abrir(mensajes, largo, corto)
+        Using mensajes As New Guion(), p As FormReproductorMP3 = Abrir(mensajes, largo, corto)
             Assert.Equal({"largo.wav", "corto.wav"}, p.lbListaReproduccion.Items.Cast(Of String)())
 
             p.btnReproducir.PerformClick()
@@ -47,7 +47,7 @@ Public Class PlayerTests
         End Using
         Assert.InRange(Reproducidos(salida)(1), 0.95, 1.05)
 
-        Using mensajes As New Mensajes(), p As FormReproductorMP3 = Abrir(mensajes)
+        Using mensajes As New Guion(), p As FormReproductorMP3 = Abrir(mensajes)
             Assert.Equal({"largo.wav", "corto.wav"}, p.lbListaReproduccion.Items.Cast(Of String)())
             p.Close()
         End Using
@@ -58,7 +58,7 @@ Public Class PlayerTests
         SettingsPorDefecto()
         SalidaDeAudio()
         Dim canciones As String() = {Cancion("a.wav", 5), Cancion("b.wav", 5), Cancion("c.wav", 5)}
-        Using mensajes As New Mensajes(), p As FormReproductorMP3 = Abrir(mensajes, canciones)
+        Using mensajes As New Guion(), p As FormReproductorMP3 = Abrir(mensajes, canciones)
             p.btnAnterior.PerformClick()
             Assert.Equal("c", p.lblTituloCancion.Text)
             p.btnSiguiente.PerformClick()
@@ -85,7 +85,7 @@ Public Class PlayerTests
     <Fact>
     Public Sub DuckingFadesToTenAndBackAndReturnsFalseWhenNothingNeedsFading()
         SettingsPorDefecto()
-        Using mensajes As New Mensajes(), p As FormReproductorMP3 = Abrir(mensajes)
+        Using mensajes As New Guion(), p As FormReproductorMP3 = Abrir(mensajes)
             Dim bajado As Boolean = False
             AddHandler p.MusicFadeOutCompleted, Sub() bajado = True
             Assert.True(p.AjustarVolumenParaAlerta(True))

@@ -54,7 +54,7 @@ Public Class SchedulerTests
     Public Sub MusicPlayingIsLoweredUnderAnEventAndRestoredAfterIt()
         SettingsPorDefecto()
         AvisosPro.My.Settings.LastPlaylistPaths = Cancion("musica.wav", 40)
-        Using datos As New DatosJuntoAlHost(), mensajes As New Mensajes(), f As New AvisosPro.Form1()
+        Using datos As New DatosJuntoAlHost(), mensajes As New Guion(), f As New AvisosPro.Form1()
             f.Show()
             f.ReproductorMP3ToolStripMenuItem.PerformClick()
             Pump(200)

@@ -69,31 +69,117 @@ Friend Module Ui
 
 End Module
 
-''' <summary>Closes the message boxes that open while it lives, keeping their texts.</summary>
-Friend Class Mensajes
+''' <summary>
+''' Drives modal windows from inside their own message loop: while it lives it answers each message
+''' box (Yes where asked, else OK) keeping its text, and runs its steps in order, each one again
+''' on the next tick until it returns True. A step that fails, or the time running out, closes the
+''' modal windows so the test can end; the failure is kept in Fallo.
+''' </summary>
+Friend Class Guion
     Implements IDisposable
 
     Public ReadOnly Textos As New List(Of String)
+    Public Fallo As Exception
+    Private ReadOnly _pasos As Queue(Of Func(Of Boolean))
+    Private ReadOnly _limite As Date = Date.Now.AddSeconds(60)
     Private WithEvents _timer As New Timer With {.Interval = 50}
 
-    Public Sub New()
+    Public Sub New(ParamArray pasos As Func(Of Boolean)())
+        _pasos = New Queue(Of Func(Of Boolean))(pasos)
         _timer.Start()
     End Sub
 
-    Private Sub Cerrar(sender As Object, e As EventArgs) Handles _timer.Tick
+    Public ReadOnly Property Terminado As Boolean
+        Get
+            Return _pasos.Count = 0
+        End Get
+    End Property
+
+    Private Sub Tick(sender As Object, e As EventArgs) Handles _timer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
             If f.GetType().Name = "MessageBoxForm" Then
-                Textos.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                f.Close()
+                Textos.Add(CStr(Campo(f, "msgbox_text")))
+                Dim botones As MessageBoxButtons = CType(Campo(f, "msgbox_buttons"), MessageBoxButtons)
+                f.DialogResult = If(botones = MessageBoxButtons.YesNo OrElse botones = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK)
+                Return
             End If
         Next
+        If Fallo Is Nothing AndAlso Date.Now > _limite Then Fallo = New TimeoutException("steps left: " & _pasos.Count)
+        If Fallo Is Nothing AndAlso _pasos.Count > 0 Then
+            Try
+                If _pasos.Peek()() Then _pasos.Dequeue()
+            Catch ex As Exception
+                Fallo = ex
+            End Try
+        End If
+        If Fallo IsNot Nothing Then
+            For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToArray()
+                f.DialogResult = DialogResult.Cancel
+            Next
+        End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
     End Sub
 
+    Friend Shared Function Campo(objeto As Object, nombre As String) As Object
+        Dim tipo As Type = objeto.GetType()
+        Do
+            Dim f As Reflection.FieldInfo = tipo.GetField(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If f IsNot Nothing Then Return f.GetValue(objeto)
+            tipo = tipo.BaseType
+        Loop
+    End Function
+
 End Class
+
+Friend Module Pasos
+
+    ''' <summary>The open window of that type, or Nothing.</summary>
+    Friend Function Abierto(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+    End Function
+
+    ''' <summary>Clicks once its window is open; the click runs after the tick, so it may open a dialog.</summary>
+    Friend Function Pulsar(Of T As Form)(boton As Func(Of T, Button)) As Func(Of Boolean)
+        Return Function()
+                   Dim f As T = Abierto(Of T)()
+                   If f Is Nothing Then Return False
+                   f.BeginInvoke(New Action(AddressOf boton(f).PerformClick))
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Acts on the window of that type once it is open.</summary>
+    Friend Function Con(Of T As Form)(accion As Action(Of T)) As Func(Of Boolean)
+        Return Function()
+                   Dim f As T = Abierto(Of T)()
+                   If f Is Nothing Then Return False
+                   accion(f)
+                   Return True
+               End Function
+    End Function
+
+    ''' <summary>Waits until the window of that type has closed.</summary>
+    Friend Function Cerrado(Of T As Form)() As Func(Of Boolean)
+        Return Function() Abierto(Of T)() Is Nothing
+    End Function
+
+    ''' <summary>Picks a file in the open file dialog.</summary>
+    Friend Function ElegirArchivo(ruta As String) As Func(Of Boolean)
+        Return Function()
+                   Dim dialogo As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+                   If dialogo Is Nothing Then Return False
+                   Dim fd As Object = Guion.Campo(dialogo, "owner")
+                   CType(Guion.Campo(fd, "fileNameComboBox"), ComboBox).Text = ruta
+                   Dim abrir As Button = CType(Guion.Campo(fd, "openSaveButton"), Button)
+                   dialogo.BeginInvoke(New Action(AddressOf abrir.PerformClick))
+                   Return True
+               End Function
+    End Function
+
+End Module
 
 ''' <summary>
 ''' The program reads its demo template and sounds beside its executable (Application.StartupPath);
