@@ -19,10 +19,6 @@ Namespace System.Speech.Synthesis
 
     Public Enum VoiceAge
         NotSet = 0
-        Child = 10
-        Teen = 15
-        Adult = 30
-        Senior = 65
     End Enum
 
     Public Class VoiceInfo

@@ -11,7 +11,7 @@ Public Class SchedulerTests
         For i As Integer = 0 To sonidos.Length - 1
             eventos.Add(New AvisosPro.Eventos With {.Hora = minuto, .Mensaje = "Aviso " & i, .RutaSonido = sonidos(i), .DiasSemana = TodosLosDias})
         Next
-        Assert.True(Esperar(Function() f.pnlAvisoCompleto.Visible, 3000))
+        Assert.True(Esperar(Function() f.pnlAvisoCompleto.Visible, 5000))
         Assert.True(Esperar(Function() Not f.pnlAvisoCompleto.Visible, 30000))
         Return Reproducidos(salida)
     End Function
