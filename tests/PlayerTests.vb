@@ -58,7 +58,9 @@ Public Class PlayerTests
         SettingsPorDefecto()
         SalidaDeAudio()
         Dim canciones As String() = {Cancion("a.wav", 5), Cancion("b.wav", 5), Cancion("c.wav", 5)}
-        Using mensajes As New Guion(), p As FormReproductorMP3 = Abrir(mensajes, canciones)
+        Using mensajes As New Guion(ElegirArchivo(String.Join(" ", canciones.Select(Function(c) """" & c & """")))), p As FormReproductorMP3 = Abrir(mensajes)
+            p.btnCargarArchivos.PerformClick()
+            Assert.Equal({"a.wav", "b.wav", "c.wav"}, p.lbListaReproduccion.Items.Cast(Of String)())
             p.btnAnterior.PerformClick()
             Assert.Equal("c", p.lblTituloCancion.Text)
             p.btnSiguiente.PerformClick()

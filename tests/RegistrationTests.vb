@@ -20,6 +20,11 @@ Public Class RegistrationTests
             Assert.False(f.ActivacionExitosa)
             Assert.False(AvisosPro.My.Settings.IsProgramActivated)
             f.Close()
+            Using otra As New AvisosPro.FormularioRegistro()
+                otra.Show()
+                Assert.Equal(f.txtHardwareID.Text, otra.txtHardwareID.Text)
+                otra.Close()
+            End Using
         End Using
     End Sub
 

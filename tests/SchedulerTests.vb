@@ -51,7 +51,7 @@ Public Class SchedulerTests
     End Sub
 
     <Fact>
-    Public Sub MusicPlayingIsLoweredUnderAnEventAndRestoredAfterIt()
+    Public Sub MusicPlayingIsLoweredUnderQueuedEventsAndRestoredAfterThem()
         SettingsPorDefecto()
         AvisosPro.My.Settings.LastPlaylistPaths = Cancion("musica.wav", 40)
         Using datos As New DatosJuntoAlHost(), mensajes As New Guion(), f As New AvisosPro.Form1()
@@ -62,9 +62,11 @@ Public Class SchedulerTests
             p.btnReproducir.PerformClick()
             Dim bajo As Boolean = False
             AddHandler p.tbVolumen.ValueChanged, Sub() bajo = bajo OrElse (p.tbVolumen.Value = 10 AndAlso Not f.pnlAvisoCompleto.Visible)
-            Dim tocados As Double() = Anunciar(f, Path.Combine(Application.StartupPath, "Audios", "aviso.wav"))
-            Assert.True(bajo, "lowered to 10 before the event starts")
-            Assert.Equal(2, tocados.Length)
+            Dim aviso As String = Path.Combine(Application.StartupPath, "Audios", "aviso.wav")
+            Dim tocados As Double() = Anunciar(f, aviso, aviso)
+            Assert.True(bajo, "lowered to 10 before the events start")
+            Assert.Equal(4, tocados.Length)
+            Assert.True(tocados(3) > 0.3, "the second event is spoken after the first")
             Assert.True(Esperar(Function() p.tbVolumen.Value = 50, 3000))
             p.Close()
             f.Close()
