@@ -60,7 +60,8 @@ Namespace System.Speech.Synthesis
         Private Shared _voices As List(Of VoiceInfo)
         Private ReadOnly _context As SynchronizationContext = SynchronizationContext.Current
         Private ReadOnly _gate As New Object()
-        Private ReadOnly _prompts As New Queue(Of String)()
+        ' Each prompt: the espeak-ng arguments and the SSML.
+        Private ReadOnly _prompts As New Queue(Of KeyValuePair(Of String, String))()
         Private _worker As Thread
         Private _process As Process
         Private _device As WaveOutEvent
@@ -124,7 +125,7 @@ Namespace System.Speech.Synthesis
         Public Sub SpeakSsmlAsync(textToSpeak As String)
             Dim arguments As String = $"-m -v {Voice.Id} -s {CInt(175 * Math.Pow(3, _rate / 10.0))} -a {_volume} --stdin --stdout"
             SyncLock _gate
-                _prompts.Enqueue(arguments & vbLf & textToSpeak)
+                _prompts.Enqueue(New KeyValuePair(Of String, String)(arguments, textToSpeak))
                 If _worker Is Nothing Then
                     _worker = New Thread(AddressOf SpeakLoop) With {.IsBackground = True}
                     _worker.Start()
@@ -152,7 +153,7 @@ Namespace System.Speech.Synthesis
 
         Private Sub SpeakLoop()
             Do
-                Dim prompt As String
+                Dim prompt As KeyValuePair(Of String, String)
                 Dim generation As Integer
                 SyncLock _gate
                     If _prompts.Count = 0 Then
@@ -174,16 +175,15 @@ Namespace System.Speech.Synthesis
             Loop
         End Sub
 
-        Private Sub Speak(prompt As String, generation As Integer)
-            Dim split As Integer = prompt.IndexOf(vbLf)
-            Dim info As New ProcessStartInfo("espeak-ng", prompt.Substring(0, split)) With {
+        Private Sub Speak(prompt As KeyValuePair(Of String, String), generation As Integer)
+            Dim info As New ProcessStartInfo("espeak-ng", prompt.Key) With {
                 .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}
             Dim wav As New MemoryStream()
             SyncLock _gate
                 If generation <> _generation Then Return
                 _process = Process.Start(info)
             End SyncLock
-            _process.StandardInput.Write(prompt.Substring(split + 1))
+            _process.StandardInput.Write(prompt.Value)
             _process.StandardInput.Close()
             _process.StandardOutput.BaseStream.CopyTo(wav)
             _process.WaitForExit()
