@@ -30,7 +30,7 @@ Public Class AlertTests
             aviso.txtTextoAvisoInmediato.Text = "Hola"
             aviso.btnEnviarInmediato.PerformClick()
             Assert.True(Esperar(Function() aviso.IsDisposed, 20000), "the form closes when the alert ends")
-            Assert.Equal("(PRUEBA DE AVISOS PRO) Hola", GetType(Form1).GetField("_currentAlertSpokenText", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+            Assert.Equal("(PRUEBA DE AVISOS PRO) Hola", Campo(f, "_currentAlertSpokenText"))
             Dim tocados As Double() = Reproducidos(salida)
             Assert.Equal(3, tocados.Length)
             Assert.InRange(tocados(0), 0.1, 1.0)

@@ -1,6 +1,6 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>Runs the message loop for the forms under test, and answers their message boxes.</summary>
+''' <summary>Runs the message loop for the forms under test and reaches into them.</summary>
 Friend Module Ui
 
     ''' <summary>Pumps messages until the condition holds or the time runs out.</summary>
@@ -26,9 +26,19 @@ Friend Module Ui
         Next
     End Sub
 
+    ''' <summary>A private field's value, declared in the object's class or one of its bases.</summary>
+    Friend Function Campo(objeto As Object, nombre As String) As Object
+        Dim tipo As Type = objeto.GetType()
+        Do
+            Dim f As Reflection.FieldInfo = tipo.GetField(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            If f IsNot Nothing Then Return f.GetValue(objeto)
+            tipo = tipo.BaseType
+        Loop
+    End Function
+
     ''' <summary>The events Form1 schedules, to put one at the current minute.</summary>
     Friend Function EventosDe(f As AvisosPro.Form1) As List(Of AvisosPro.Eventos)
-        Return CType(GetType(AvisosPro.Form1).GetField("_listaEventos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), List(Of AvisosPro.Eventos))
+        Return CType(Campo(f, "_listaEventos"), List(Of AvisosPro.Eventos))
     End Function
 
     ''' <summary>The current minute, at least five seconds before it ends.</summary>
@@ -123,15 +133,6 @@ Friend Class Guion
         _timer.Dispose()
     End Sub
 
-    Friend Shared Function Campo(objeto As Object, nombre As String) As Object
-        Dim tipo As Type = objeto.GetType()
-        Do
-            Dim f As Reflection.FieldInfo = tipo.GetField(nombre, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            If f IsNot Nothing Then Return f.GetValue(objeto)
-            tipo = tipo.BaseType
-        Loop
-    End Function
-
 End Class
 
 Friend Module Pasos
@@ -171,9 +172,9 @@ Friend Module Pasos
         Return Function()
                    Dim dialogo As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
                    If dialogo Is Nothing Then Return False
-                   Dim fd As Object = Guion.Campo(dialogo, "owner")
-                   CType(Guion.Campo(fd, "fileNameComboBox"), ComboBox).Text = ruta
-                   Dim abrir As Button = CType(Guion.Campo(fd, "openSaveButton"), Button)
+                   Dim fd As Object = Campo(dialogo, "owner")
+                   CType(Campo(fd, "fileNameComboBox"), ComboBox).Text = ruta
+                   Dim abrir As Button = CType(Campo(fd, "openSaveButton"), Button)
                    dialogo.BeginInvoke(New Action(AddressOf abrir.PerformClick))
                    Return True
                End Function
