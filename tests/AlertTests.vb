@@ -8,6 +8,7 @@ Public Class AlertTests
         Dim salida As String = SalidaDeAudio()
         Using datos As New DatosJuntoAlHost(), f As New Form1()
             f.Show()
+            EventosDe(f).Clear()
             f.AvisoInmediatoToolStripMenuItem.PerformClick()
             Pump(100)
             Dim aviso As FormularioAvisoInmediato = Application.OpenForms.OfType(Of FormularioAvisoInmediato)().Single()

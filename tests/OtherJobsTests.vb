@@ -57,6 +57,7 @@ Public Class OtherJobsTests
         AvisosPro.My.Settings.LastPlaylistPaths = musica
         Using datos As New DatosJuntoAlHost(), g As New Guion(), f As New Form1()
             f.Show()
+            EventosDe(f).Clear()
             f.ReproductorMP3ToolStripMenuItem.PerformClick()
             Pump(200)
             Dim p As FormReproductorMP3 = Abierto(Of FormReproductorMP3)()

@@ -29,7 +29,7 @@ Public Class TemplateTests
     <Fact>
     Public Sub NewTemplateAddsEditsAndDeletesEventsSortedByTimeAndRefusesToSaveInDemo()
         SettingsPorDefecto()
-        Dim antes, editado, despues As String()
+        Dim antes As String() = Nothing, editado As String() = Nothing, despues As String() = Nothing
         Dim pasos As New List(Of Func(Of Boolean))
         pasos.Add(Pulsar(Of FormularioPlantillas)(Function(p) p.btnAnadirEvento))
         pasos.AddRange(Evento(8, 30, "Abrimos", "aviso.wav", "chkLunes", "chkViernes"))

@@ -36,7 +36,7 @@ Friend Module Ui
         Loop
     End Function
 
-    ''' <summary>The events Form1 schedules, to put one at the current minute.</summary>
+    ''' <summary>The events Form1 schedules, to put one at the current minute or keep the demo's out of a test.</summary>
     Friend Function EventosDe(f As AvisosPro.Form1) As List(Of AvisosPro.Eventos)
         Return CType(Campo(f, "_listaEventos"), List(Of AvisosPro.Eventos))
     End Function

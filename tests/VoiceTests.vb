@@ -8,6 +8,7 @@ Public Class VoiceTests
         Dim salida As String = SalidaDeAudio()
         Using datos As New DatosJuntoAlHost(), f As New AvisosPro.Form1()
             f.Show()
+            EventosDe(f).Clear()
             f.GestionDeVocesToolStripMenuItem.PerformClick()
             Pump(200)
             Dim voz As AvisosPro.FormConfiguracionVoz = Application.OpenForms.OfType(Of AvisosPro.FormConfiguracionVoz)().Single()
