@@ -56,6 +56,7 @@ Public Class SchedulerTests
         AvisosPro.My.Settings.LastPlaylistPaths = Cancion("musica.wav", 40)
         Using datos As New DatosJuntoAlHost(), mensajes As New Guion(), f As New AvisosPro.Form1()
             f.Show()
+            EventosDe(f).Clear()
             f.ReproductorMP3ToolStripMenuItem.PerformClick()
             Pump(200)
             Dim p As AvisosPro.FormReproductorMP3 = Application.OpenForms.OfType(Of AvisosPro.FormReproductorMP3)().Single()
