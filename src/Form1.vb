@@ -455,7 +455,7 @@ Public Class Form1
         ' Formatted with the es-ES culture, so weekday and month names come out in Spanish
         ' whatever the Windows locale is. Timer1_Tick rewrites the label with the same pattern
         ' when the date changes.
-        lblFechaCompleta.Text = System.DateTime.Now.ToString("dddd, d 'de' MMMM 'de'yyyy", New CultureInfo("es-ES"))
+        lblFechaCompleta.Text = System.DateTime.Now.ToString("dddd, d 'de' MMMM 'de' yyyy", New CultureInfo("es-ES"))
 
         ' Timer1 drives both the clock and the scheduler; its 1000 ms interval comes from the
         ' designer.
@@ -987,7 +987,7 @@ Public Class Form1
         ' the fired keys are cleared so yesterday's announcements can fire again today, and
         ' today's list is rebuilt for the new weekday.
         If ahora.Date <> _fechaUltimaComprobacion.Date Then
-            lblFechaCompleta.Text = ahora.ToString("dddd, d 'de' MMMM 'de'yyyy", New CultureInfo("es-ES"))
+            lblFechaCompleta.Text = ahora.ToString("dddd, d 'de' MMMM 'de' yyyy", New CultureInfo("es-ES"))
             _eventosDisparadosHoy.Clear()
             _fechaUltimaComprobacion = ahora.Date
             ActualizarEventosHoyUI()

@@ -10,6 +10,7 @@ Public Class StartTests
             Dim despues As Date = Date.Now
             Assert.Equal("Plantilla Actual: PlantillaPruebas", f.lblPlantillaActual.Text)
             Assert.Contains("NO ACTIVADO", f.lblEstadoActivacion.Text)
+            Assert.EndsWith(" de " & Date.Now.Year, f.lblFechaCompleta.Text)
             Dim lineas As String() = f.lstEventosHoy.Items.Cast(Of String)().ToArray()
             Assert.Equal(5, lineas.Length)
             Dim base As Date = If(lineas(0).StartsWith(PrimerMinuto(antes).ToString("HH:mm")), PrimerMinuto(antes), PrimerMinuto(despues))
