@@ -1347,14 +1347,14 @@ Public Class Form1
                 _speechSynthesizer.Volume = chequeavolumeVoicePlantilla
 
                 ' Construir un String formateado SSML con el tono seleccionado
-                Dim toneVoicePlantilla As String = $"{chequeatoneVoicePlantilla}st" ' Asume que el tono se ajusta en semitonos (st)
+                Dim toneVoicePlantilla As String = $"{chequeatoneVoicePlantilla:+0;-0;0}st" ' Asume que el tono se ajusta en semitonos (st)
 
                 ' Obtener el idioma actual de la voz seleccionada o sintetizador
                 Dim currentVoice As String = "es-ES" ' Idioma por defecto si no se puede obtener
                 ' xml:lang takes the culture of the selected voice, for example es-ES, so the SSML
                 ' document's language matches the voice; es-ES is used when no culture is
                 ' available. The pitch was built as semitones: a stored tone of 2 gives
-                ' pitch='2st', and -3 gives '-3st'.
+                ' pitch='+2st', and -3 gives '-3st'.
                 If _speechSynthesizer.Voice IsNot Nothing AndAlso _speechSynthesizer.Voice.Culture IsNot Nothing Then
                     currentVoice = _speechSynthesizer.Voice.Culture.Name
                 End If
@@ -1426,10 +1426,12 @@ Public Class Form1
     ''' <summary>
     ''' Runs 500 ms after the last event of a run ends. It restores the label style, hides the
     ''' message panel, and minimises the window again if ProcessAudioQueue had restored it. The
-    ''' label text is left for the next Timer1_Tick to replace.
+    ''' label text is left for the next Timer1_Tick to replace. The music is asked back here too,
+    ''' for events that ended without SpeakCompleted (no text, or a failed sound or speech).
     ''' </summary>
     Private Sub AvisoVisualTimer_Tick(sender As Object, e As EventArgs) Handles _avisoVisualTimer.Tick
         _avisoVisualTimer.Stop() ' Detener el timer de la UI al finalizar el aviso completo
+        If miReproductorMP3 IsNot Nothing AndAlso Not miReproductorMP3.IsDisposed Then miReproductorMP3.AjustarVolumenParaAlerta(False)
 
         ' Restaurar el estilo visual original del mensaje de evento en la UI principal
         RestaurarMensajeEventoUI()
@@ -2273,7 +2275,7 @@ Public Class Form1
             End If
 
             ' Tono de la voz (prosodia SSML)
-            Dim toneVoicePlantilla As String = $"{_currentAlertVoiceTone}st"
+            Dim toneVoicePlantilla As String = $"{_currentAlertVoiceTone:+0;-0;0}st"
 
             ' Idioma de la voz seleccionada
             Dim currentVoice As String = "es-ES"

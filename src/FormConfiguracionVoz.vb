@@ -211,7 +211,7 @@ Public Class FormConfiguracionVoz
                 Dim textoPrueba As String = $"Esta es una prueba de voz para {nombreEmpresaPrueba}."
 
                 ' Construir el tono en formato SSML. Asumimos que SAPI lo interpretará.
-                Dim pitchValueSsml As String = $"{trkTonoVoz.Value}st" ' Formato semitono para SSML
+                Dim pitchValueSsml As String = $"{trkTonoVoz.Value:+0;-0;0}st" ' Formato semitono para SSML
 
                 ' Used only if the current voice reports no culture; otherwise the voice's own
                 ' culture name, such as "es-ES" or "en-US", sets xml:lang.
@@ -226,7 +226,7 @@ Public Class FormConfiguracionVoz
                                          "</speak>"
 
                 ' The SSML uses the trackbar value in semitones: a value of -3 gives pitch='-3st',
-                ' and 5 gives pitch='5st' with no plus sign. The phrase is escaped with
+                ' and 5 gives pitch='+5st'. The phrase is escaped with
                 ' SecurityElement.Escape, so characters such as & or < in the company name do not
                 ' break the XML.
                 Console.WriteLine($"DEBUG SSML: {ssmlText}") ' Log para ver el SSML generado

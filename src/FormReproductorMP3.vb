@@ -415,8 +415,7 @@ Public Class FormReproductorMP3
             btnReproducir.Enabled = False
             btnSiguiente.Enabled = False
             btnDetener.Enabled = False
-            ' Only btnCargarArchivos_Click re-enables the slider after this, when files are
-            ' loaded. StopAndResetPlayer and SongFinishedCleanUp leave it disabled.
+            ' btnCargarArchivos_Click and PlaySong re-enable the slider after this.
             tbVolumen.Enabled = False
             Console.WriteLine("DEBUG: Reproductor MP3 - ResetPlayerUI FIN.")
         Catch ex As Exception
@@ -473,6 +472,7 @@ Public Class FormReproductorMP3
             btnReproducir.Enabled = True
             btnSiguiente.Enabled = True
             btnDetener.Enabled = True
+            tbVolumen.Enabled = True
 
             Dim currentFileName As String = Path.GetFileName(filePath)
             ' The list is searched by file name, not by path, and the first match wins. With
@@ -670,8 +670,8 @@ Public Class FormReproductorMP3
                     btnReproducir.Enabled = True
                     btnSiguiente.Enabled = True
                     btnDetener.Enabled = True
-                    ' The only place that re-enables the volume slider after ResetPlayerUI has
-                    ' disabled it.
+                    ' Re-enables the volume slider after ResetPlayerUI has disabled it, as
+                    ' PlaySong does.
                     tbVolumen.Enabled = True
                 Else
                     ResetPlayerUI()
@@ -1218,16 +1218,13 @@ Public Class FormReproductorMP3
 
         If bajarVolumen Then
             ' **Configuración para Fade OUT (bajar el volumen)**
-            OriginalVolume = If(AxWindowsMediaPlayer1.settings.volume > 0, AxWindowsMediaPlayer1.settings.volume, tbVolumen.Value)
-            ' OriginalVolume is recorded before the low-volume check below, so it is updated even
-            ' when this call returns False.
-            Console.WriteLine($"DEBUG: Reproductor MP3 - OriginalVolume guardado: {OriginalVolume}.")
-
             ' Solo iniciar el fade out si el volumen actual es superior a DUCKED_VOLUME_LEVEL
             If AxWindowsMediaPlayer1.settings.volume <= DUCKED_VOLUME_LEVEL Then
                 Console.WriteLine($"DEBUG: Reproductor MP3 - Volumen ya bajo ({AxWindowsMediaPlayer1.settings.volume}). No se necesita fade-out. Retornando False.")
                 Return False ' No se necesita fade-out
             End If
+            OriginalVolume = If(AxWindowsMediaPlayer1.settings.volume > 0, AxWindowsMediaPlayer1.settings.volume, tbVolumen.Value)
+            Console.WriteLine($"DEBUG: Reproductor MP3 - OriginalVolume guardado: {OriginalVolume}.")
 
             ' The fade starts from the player's own volume; at 70, the fade-out runs from 70 to 10
             ' in 2-unit steps.

@@ -43,6 +43,10 @@ Public Class PlayerTests
             Assert.True(Esperar(Function() p.lblTituloCancion.Text = "corto", 4000), "cut at 30 s, the next song starts")
             Assert.True(Esperar(Function() p.lblTituloCancion.Text = "largo", 3000), "at its end the next song starts by itself")
             p.btnDetener.PerformClick()
+            Assert.False(p.tbVolumen.Enabled)
+            p.btnReproducir.PerformClick()
+            Assert.True(p.tbVolumen.Enabled, "Play after Stop gives the volume back")
+            p.btnDetener.PerformClick()
             p.Close()
         End Using
         Assert.InRange(Reproducidos(salida)(1), 0.95, 1.05)
@@ -93,6 +97,7 @@ Public Class PlayerTests
             Assert.True(p.AjustarVolumenParaAlerta(True))
             Assert.True(Esperar(Function() bajado, 3000))
             Assert.Equal(10, p.tbVolumen.Value)
+            Assert.False(p.AjustarVolumenParaAlerta(True))
             Assert.True(p.AjustarVolumenParaAlerta(False))
             Assert.True(Esperar(Function() p.tbVolumen.Value = 50, 3000))
             Assert.False(p.AjustarVolumenParaAlerta(False))

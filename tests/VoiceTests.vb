@@ -16,12 +16,15 @@ Public Class VoiceTests
             Assert.True(espanol >= 0)
             voz.cbVocesDisponibles.SelectedIndex = espanol
             voz.trkVelocidadVoz.Value = 3
-            voz.trkTonoVoz.Value = 2
-
-            voz.btnProbarVoz.PerformClick()
-            Assert.False(voz.btnGuardar.Enabled)
-            Assert.True(Esperar(Function() voz.btnGuardar.Enabled, 15000))
-            Assert.Single(Reproducidos(salida))
+            For Each tono As Integer In {0, 2}
+                voz.trkTonoVoz.Value = tono
+                voz.btnProbarVoz.PerformClick()
+                Assert.False(voz.btnGuardar.Enabled)
+                Assert.True(Esperar(Function() voz.btnGuardar.Enabled, 15000))
+            Next
+            Dim pruebas As String() = Directory.GetFiles(salida, "*.wav").OrderBy(Function(a) a).ToArray()
+            Assert.Equal(2, pruebas.Length)
+            Assert.NotEqual(File.ReadAllBytes(pruebas(0)), File.ReadAllBytes(pruebas(1)))
 
             voz.btnGuardar.PerformClick()
             Pump(100)
