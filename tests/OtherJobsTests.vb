@@ -71,4 +71,21 @@ Public Class OtherJobsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ASavedSettingComesBackAtTheNextStartAndAnUnchangedOneKeepsItsDefault()
+        ' A new user's folder, so this is the first save, as at a first start.
+        Dim anterior As String = Environment.GetEnvironmentVariable("XDG_DATA_HOME")
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Path.GetTempPath(), "avisos-" & Guid.NewGuid().ToString("N")))
+        Try
+            Dim guardados As New AvisosPro.My.MySettings()
+            guardados.VozTTSSeleccionada = "Spanish (Spain)"
+            guardados.Save()
+            Dim leidos As New AvisosPro.My.MySettings()
+            Assert.Equal("Spanish (Spain)", leidos.VozTTSSeleccionada)
+            Assert.Equal("100", leidos.VolumenVozTTS)
+        Finally
+            Environment.SetEnvironmentVariable("XDG_DATA_HOME", anterior)
+        End Try
+    End Sub
+
 End Class
