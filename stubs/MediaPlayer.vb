@@ -94,6 +94,8 @@ Namespace AxWMPLib
         Private _reader As AudioFileReader
         Private _device As WaveOutEvent
         Private _url As String = ""
+        ' Counts the close() calls: a state change posted before one of them is dropped.
+        Private _closings As Integer
 
         Public Event PlayStateChange(sender As Object, e As _WMPOCXEvents_PlayStateChangeEvent)
 
@@ -118,7 +120,13 @@ Namespace AxWMPLib
                 Unload()
                 _url = If(value, "")
                 If _url.Length = 0 Then Return
-                _reader = New AudioFileReader(_url)
+                Try
+                    _reader = New AudioFileReader(_url)
+                Catch
+                    ' The next URL and play() find the control as after a stop.
+                    _playState = WMPPlayState.wmppsStopped
+                    Throw
+                End Try
                 _currentMedia = New IWMPMedia(_reader.TotalTime.TotalSeconds)
                 OpenDevice()
                 If _playState = WMPPlayState.wmppsMediaEnded Then
@@ -134,6 +142,7 @@ Namespace AxWMPLib
             Unload()
             _url = ""
             _playState = WMPPlayState.wmppsUndefined
+            _closings += 1
         End Sub
 
         Friend Sub PlayMedia()
@@ -200,7 +209,10 @@ Namespace AxWMPLib
 
         Private Sub SetState(state As WMPPlayState)
             _playState = state
-            _context.Post(Sub(o) RaiseEvent PlayStateChange(Me, New _WMPOCXEvents_PlayStateChangeEvent(state)), Nothing)
+            Dim closings As Integer = _closings
+            _context.Post(Sub(o)
+                              If closings = _closings Then RaiseEvent PlayStateChange(Me, New _WMPOCXEvents_PlayStateChangeEvent(state))
+                          End Sub, Nothing)
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

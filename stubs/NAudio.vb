@@ -11,6 +11,8 @@ Namespace NAudio.Wave
         Inherits WaveStream
 
         Private ReadOnly _source As WaveStream
+        ' The file's own reader, under _source when that reads it in another format.
+        Private ReadOnly _file As WaveStream
         Private ReadOnly _channel As SampleChannel
         Private ReadOnly _lock As New Object()
         Private _floats As Single() = New Single(-1) {}
@@ -19,7 +21,17 @@ Namespace NAudio.Wave
             If Path.GetExtension(fileName).Equals(".mp3", StringComparison.OrdinalIgnoreCase) Then
                 _source = New Mp3Stream(fileName)
             Else
-                _source = New WaveFileReader(fileName)
+                _file = New WaveFileReader(fileName)
+                Dim format As WaveFormat = _file.WaveFormat
+                If format.Encoding = WaveFormatEncoding.Extensible Then
+                    ' SampleChannel takes only plain PCM and IEEE float, so the extensible layout is
+                    ' read as the plain format its sub-format names: the sub-format's first two
+                    ' bytes, after the valid bits and the channel mask, are that format's tag.
+                    Dim tag As WaveFormatEncoding = CType(BitConverter.ToUInt16(CType(format, WaveFormatExtraData).ExtraData, 6), WaveFormatEncoding)
+                    _source = New RawSourceWaveStream(_file, WaveFormat.CreateCustomFormat(tag, format.SampleRate, format.Channels, format.AverageBytesPerSecond, format.BlockAlign, format.BitsPerSample))
+                Else
+                    _source = _file
+                End If
             End If
             _channel = New SampleChannel(_source, False)
         End Sub
@@ -58,7 +70,10 @@ Namespace NAudio.Wave
         End Function
 
         Protected Overrides Sub Dispose(disposing As Boolean)
-            If disposing Then _source.Dispose()
+            If disposing Then
+                _source.Dispose()
+                If _file IsNot Nothing AndAlso _file IsNot _source Then _file.Dispose()
+            End If
             MyBase.Dispose(disposing)
         End Sub
 
