@@ -6,9 +6,7 @@ Public Class AudioTests
         Dim salida As String = SalidaDeAudio()
         Using datos As New DatosJuntoAlHost()
             ' 3 s in the extensible layout that tools write for 24- and 32-bit samples.
-            Using w As New NAudio.Wave.WaveFileWriter(Path.Combine(Application.StartupPath, "Audios", "extensible.wav"), New NAudio.Wave.WaveFormatExtensible(8000, 32, 2))
-                w.Write(New Byte(8000 * 8 * 3 - 1) {}, 0, 8000 * 8 * 3)
-            End Using
+            File.Copy(Cancion("extensible.wav", 3, New NAudio.Wave.WaveFormatExtensible(8000, 32, 2)), Path.Combine(Application.StartupPath, "Audios", "extensible.wav"), True)
             Using f As New AvisosPro.FormGestionAudios(False)
                 f.Show()
                 Pump(100)

@@ -67,12 +67,13 @@ Friend Module Ui
 
     Private ReadOnly Carpeta As String = Path.Combine(Path.GetTempPath(), "avisos-canciones")
 
-    ''' <summary>A silent .wav of the given length, as a song for the player.</summary>
-    Friend Function Cancion(nombre As String, segundos As Integer) As String
+    ''' <summary>A silent .wav of the given length, 16-bit mono unless a format is given, as a song for the player.</summary>
+    Friend Function Cancion(nombre As String, segundos As Integer, Optional formato As NAudio.Wave.WaveFormat = Nothing) As String
         Directory.CreateDirectory(Carpeta)
         Dim ruta As String = Path.Combine(Carpeta, nombre)
-        Using w As New NAudio.Wave.WaveFileWriter(ruta, New NAudio.Wave.WaveFormat(8000, 16, 1))
-            w.Write(New Byte(16000 * segundos - 1) {}, 0, 16000 * segundos)
+        Using w As New NAudio.Wave.WaveFileWriter(ruta, If(formato, New NAudio.Wave.WaveFormat(8000, 16, 1)))
+            Dim bytes As Integer = w.WaveFormat.AverageBytesPerSecond * segundos
+            w.Write(New Byte(bytes - 1) {}, 0, bytes)
         End Using
         Return ruta
     End Function
