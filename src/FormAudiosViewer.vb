@@ -210,8 +210,9 @@ Public Class FormAudiosViewer
                           Console.WriteLine($"Error en WaveOutDevice_PlaybackStopped: {e.Exception.Message}")
                       End If
                       ' When playback ends naturally, this is where the reader is disposed and the
-                      ' buttons return to idle.
-                      StopPlayback()
+                      ' buttons return to idle. A stop queued by StopPlayback before a new preview
+                      ' started arrives while that preview plays, and leaves it playing.
+                      If _waveOutDevice.PlaybackState <> PlaybackState.Playing Then StopPlayback()
                       Console.WriteLine("Reproducción de audio completada o detenida por evento.")
                   End Sub)
     End Sub

@@ -43,6 +43,12 @@ Public Class FormGuardarAviso
             MessageBox.Show("Por favor, introduce un nombre de archivo.", "Nombre Requerido", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return
         End If
+        ' A separator or another character not allowed in a file name would leave the folder or
+        ' fail the save, so the name is refused here, as FormGuardarPlantilla does.
+        If txtFileName.Text.Trim().IndexOfAny(Path.GetInvalidFileNameChars()) >= 0 Then
+            MessageBox.Show("El nombre del archivo contiene caracteres inválidos. Por favor, usa solo letras, números, guiones y espacios.", "Nombre Inválido", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
 
         FileName = txtFileName.Text.Trim()
         ' The check ignores case. "aviso" becomes "aviso.txt", "Aviso.TXT" is kept as it is, and

@@ -56,9 +56,9 @@ Public Class FormReproductorMP3
     ''' </summary>
     Private IsSeeking As Boolean = False
     ''' <summary>
-    ''' The volume that a fade-in returns to. It is captured when a fade-out starts and is also
-    ''' overwritten whenever the user moves tbVolumen. A slider change made while the music is
-    ''' lowered therefore becomes the restore target.
+    ''' The volume that a fade-in returns to. It is captured when a fade-out starts from a volume
+    ''' that no fade is moving, and is also overwritten whenever the user moves tbVolumen. A slider
+    ''' change made while the music is lowered therefore becomes the restore target.
     ''' </summary>
     Private OriginalVolume As Integer = 50
 
@@ -474,12 +474,10 @@ Public Class FormReproductorMP3
             btnDetener.Enabled = True
             tbVolumen.Enabled = True
 
-            Dim currentFileName As String = Path.GetFileName(filePath)
-            ' The list is searched by file name, not by path, and the first match wins. With
-            ' C:\A\x.mp3 and C:\B\x.mp3 both loaded, playing the second selects item 0, and the
-            ' resulting SelectedIndexChanged sets CancionActual to 0.
+            ' The list is searched by full path, which ListaArchivos holds in the list box's order,
+            ' so with C:\A\x.mp3 and C:\B\x.mp3 both loaded, playing the second selects item 1.
             For i As Integer = 0 To lbListaReproduccion.Items.Count - 1
-                If lbListaReproduccion.Items(i).ToString() = currentFileName Then
+                If ListaArchivos(i) = filePath Then
                     lbListaReproduccion.SelectedIndex = i
                     Exit For
                 End If
@@ -1025,12 +1023,11 @@ Public Class FormReproductorMP3
                 Pausado = False
                 ReproduccionTimer.Start()
 
-                ' The same first-match-by-file-name selection as in PlaySong. It is needed here
-                ' because the auto-advance path never runs PlaySong, and the SelectedIndexChanged
-                ' it raises updates CancionActual.
-                Dim currentFileName As String = Path.GetFileName(AxWindowsMediaPlayer1.URL)
+                ' The same selection by full path as in PlaySong. It is needed here because the
+                ' auto-advance path never runs PlaySong, and the SelectedIndexChanged it raises
+                ' updates CancionActual.
                 For i As Integer = 0 To lbListaReproduccion.Items.Count - 1
-                    If lbListaReproduccion.Items(i).ToString() = currentFileName Then
+                    If ListaArchivos(i) = AxWindowsMediaPlayer1.URL Then
                         lbListaReproduccion.SelectedIndex = i
                         Exit For
                     End If
@@ -1223,7 +1220,9 @@ Public Class FormReproductorMP3
                 Console.WriteLine($"DEBUG: Reproductor MP3 - Volumen ya bajo ({AxWindowsMediaPlayer1.settings.volume}). No se necesita fade-out. Retornando False.")
                 Return False ' No se necesita fade-out
             End If
-            OriginalVolume = If(AxWindowsMediaPlayer1.settings.volume > 0, AxWindowsMediaPlayer1.settings.volume, tbVolumen.Value)
+            ' Recorded only from a volume at rest: in the middle of a fade the volume is a step
+            ' of that fade, and the level to restore is the one already recorded.
+            If _fadeDirection = 0 Then OriginalVolume = If(AxWindowsMediaPlayer1.settings.volume > 0, AxWindowsMediaPlayer1.settings.volume, tbVolumen.Value)
             Console.WriteLine($"DEBUG: Reproductor MP3 - OriginalVolume guardado: {OriginalVolume}.")
 
             ' The fade starts from the player's own volume; at 70, the fade-out runs from 70 to 10

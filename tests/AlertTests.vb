@@ -22,8 +22,11 @@ Public Class AlertTests
             filas("tono.mp3").Selected = True
             visor.btnPlayAudio.PerformClick()
             Pump(300)
-            visor.btnStopAudio.PerformClick()
             filas("aviso.wav").Selected = True
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(visor.lvAudios, {EventArgs.Empty})
+            Pump(300)
+            Assert.True(visor.btnStopAudio.Enabled, "a double-click on another file while a preview plays leaves the new preview playing")
+            visor.btnStopAudio.PerformClick()
             visor.btnSelectAudio.PerformClick()
             Pump(100)
             Assert.Equal("aviso.wav", aviso.txtRutaSonidoInmediato.Text)
@@ -33,10 +36,11 @@ Public Class AlertTests
             Assert.True(Esperar(Function() aviso.IsDisposed, 20000), "the form closes when the alert ends")
             Assert.Equal("(PRUEBA DE AVISOS PRO) Hola", Campo(f, "_currentAlertSpokenText"))
             Dim tocados As Double() = Reproducidos(salida)
-            Assert.Equal(3, tocados.Length)
+            Assert.Equal(4, tocados.Length)
             Assert.InRange(tocados(0), 0.1, 1.0)
-            Assert.InRange(tocados(1), 0.95, 1.05)
-            Assert.True(tocados(2) > 0.5, "the text is spoken")
+            Assert.InRange(tocados(1), 0.2, 1.0)
+            Assert.InRange(tocados(2), 0.95, 1.05)
+            Assert.True(tocados(3) > 0.5, "the text is spoken")
             f.Close()
         End Using
     End Sub

@@ -89,6 +89,26 @@ Public Class PlayerTests
     End Sub
 
     <Fact>
+    Public Sub TwoSongsOfOneNameInDifferentFoldersKeepTheirOwnPlaceInTheList()
+        SettingsPorDefecto()
+        SalidaDeAudio()
+        Dim primera As String = Cancion("igual.wav", 5)
+        Dim segunda As String = Path.Combine(Path.GetDirectoryName(primera), "otra", "igual.wav")
+        Directory.CreateDirectory(Path.GetDirectoryName(segunda))
+        File.Copy(primera, segunda, True)
+        Using mensajes As New Guion(), p As FormReproductorMP3 = Abrir(mensajes, primera, segunda, Cancion("ultima.wav", 5))
+            p.lbListaReproduccion.SelectedIndex = 1
+            p.btnReproducir.PerformClick()
+            Assert.True(Esperar(Function() p.lblTiempoTotal.Text = "00:05"))
+            Assert.Equal(1, p.lbListaReproduccion.SelectedIndex)
+            p.btnSiguiente.PerformClick()
+            Assert.Equal("ultima", p.lblTituloCancion.Text)
+            p.btnDetener.PerformClick()
+            p.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DuckingFadesToTenAndBackAndReturnsFalseWhenNothingNeedsFading()
         SettingsPorDefecto()
         Using mensajes As New Guion(), p As FormReproductorMP3 = Abrir(mensajes)
@@ -101,6 +121,13 @@ Public Class PlayerTests
             Assert.True(p.AjustarVolumenParaAlerta(False))
             Assert.True(Esperar(Function() p.tbVolumen.Value = 50, 3000))
             Assert.False(p.AjustarVolumenParaAlerta(False))
+
+            Assert.True(p.AjustarVolumenParaAlerta(True))
+            Pump(300)
+            Assert.True(p.AjustarVolumenParaAlerta(True), "a second lowering in the middle of the fade")
+            Assert.True(Esperar(Function() p.tbVolumen.Value = 10, 3000))
+            Assert.True(p.AjustarVolumenParaAlerta(False))
+            Assert.True(Esperar(Function() p.tbVolumen.Value = 50, 3000), "back to the level before the first lowering")
             p.Close()
         End Using
     End Sub
