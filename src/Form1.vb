@@ -724,6 +724,7 @@ Public Class Form1
             ' it is never shown here. Any exception from reading or parsing lands in the Catch.
             Dim frmTemp As FormularioPlantillas = New FormularioPlantillas(rutaArchivo, _rutaCarpetaAudios, _isProgramActivated)
             _listaEventos = frmTemp.EventosCargados
+            frmTemp.Dispose()
 
             ' Si la plantilla cargada es la de pruebas, añade "Esto es una prueba de AvisosPro. " al evento
             If rutaArchivo.EndsWith("PlantillaPruebas.xml", StringComparison.OrdinalIgnoreCase) Then ' Usar OrdinalIgnoreCase para evitar problemas de mayúsc./minúsc.
@@ -1252,6 +1253,11 @@ Public Class Form1
             Catch ex As Exception
 
                 Console.WriteLine($"ERROR: IniciarReproduccionEventoActual - Fallo en NAudio: {ex.Message}. Intentando con texto.")
+                ' The device and a reader already opened are released, as at the end of a sound.
+                If _currentWaveOutDevice IsNot Nothing Then _currentWaveOutDevice.Dispose()
+                If _currentAudioFileReader IsNot Nothing Then _currentAudioFileReader.Dispose()
+                _currentWaveOutDevice = Nothing
+                _currentAudioFileReader = Nothing
 
                 ' If the file cannot be opened or played, the event falls back to speech after the
                 ' usual 500 ms delay.
@@ -1749,12 +1755,12 @@ Public Class Form1
         Try
             If Not String.IsNullOrEmpty(rutaLogoActual) AndAlso System.IO.File.Exists(rutaLogoActual) Then
                 ' Si hay un logo personalizado y el archivo existe, cargarlo (ya comprimido)
-                Using ms As New MemoryStream(File.ReadAllBytes(rutaLogoActual))
+                Using ms As New MemoryStream(File.ReadAllBytes(rutaLogoActual)), original As Image = Image.FromStream(ms)
                     ' The file is read fully into memory and copied into a new Bitmap, so neither
                     ' the file nor the stream stays in use. GDI+ needs the source stream to stay
                     ' open for an image made by Image.FromStream, and a file held open could not
                     ' be deleted later by EliminarArchivoLogo.
-                    Panel1.BackgroundImage = New Bitmap(Image.FromStream(ms))
+                    Panel1.BackgroundImage = New Bitmap(original)
                 End Using
             Else
                 ' Si no hay logo personalizado o el archivo no existe, cargar el logo por defecto (AvisosPro.png)
@@ -1926,10 +1932,14 @@ Public Class Form1
             _currentImmediateAlertForm = Nothing ' Opcional, pero buena práctica
         End If
 
+        ' The immediate alert's sound and speech stop here too, so no callback reaches this form.
+        StopCurrentImmediateAlertPlayback()
+        If _miSpeechSynthesizerAlerta IsNot Nothing Then _miSpeechSynthesizerAlerta.Dispose()
+
         ' Liberar recursos ACTUALES
         If _speechSynthesizer IsNot Nothing Then
-            ' Only the reference is dropped here; StopAndCleanUpAllPlayback has already cancelled
-            ' its pending speech.
+            ' StopAndCleanUpAllPlayback has already cancelled its pending speech.
+            _speechSynthesizer.Dispose()
             _speechSynthesizer = Nothing
         End If
         If _playbackSequenceTimer IsNot Nothing Then
@@ -2066,13 +2076,19 @@ Public Class Form1
             If File.Exists(_currentAlertSoundPath) Then
                 ' The stored path is used here because the method argument is gone. File.Exists
                 ' returns False for an empty path, which sends the alert straight to speech.
-                _alertWaveOutDevice = New WaveOutEvent()
-                _alertAudioFileReader = New AudioFileReader(_currentAlertSoundPath)
-                AddHandler _alertWaveOutDevice.PlaybackStopped, AddressOf AlertAudioPlaybackStopped
+                ' A file that can't be read ends the alert, as it does when no fade is needed.
+                Try
+                    _alertWaveOutDevice = New WaveOutEvent()
+                    _alertAudioFileReader = New AudioFileReader(_currentAlertSoundPath)
+                    AddHandler _alertWaveOutDevice.PlaybackStopped, AddressOf AlertAudioPlaybackStopped
 
-                _alertWaveOutDevice.Init(_alertAudioFileReader)
-                _alertWaveOutDevice.Play()
-                Console.WriteLine("DEBUG: Audio de aviso inmediato iniciado (tras ducking).")
+                    _alertWaveOutDevice.Init(_alertAudioFileReader)
+                    _alertWaveOutDevice.Play()
+                    Console.WriteLine("DEBUG: Audio de aviso inmediato iniciado (tras ducking).")
+                Catch ex As Exception
+                    Console.WriteLine($"ERROR: Error al iniciar la reproducción de aviso inmediato tras el ducking: {ex.Message}")
+                    FinalizarAvisoInmediato()
+                End Try
             Else
                 Console.WriteLine($"ERROR: Archivo de audio no encontrado para aviso inmediato: {_currentAlertSoundPath}. Procediendo solo con TTS (tras ducking).")
                 ReproducirAlertTextoInmediato()
@@ -2106,9 +2122,6 @@ Public Class Form1
             Exit Sub
         End If
 
-        ' --- Asignación de la ruta del audio ---
-        _currentAlertSoundPath = audioFilePath
-
         If _isAvisoInmediatoReproduciendo Then
             Console.WriteLine("DEBUG: Aviso inmediato ya en reproducción. Ignorando nueva solicitud.")
             Exit Sub
@@ -2116,6 +2129,9 @@ Public Class Form1
 
         ' Marca el inicio de la reproducción del aviso inmediato
         _isAvisoInmediatoReproduciendo = True
+
+        ' --- Asignación de la ruta del audio ---
+        _currentAlertSoundPath = audioFilePath
 
         ' These are kept in fields because the text may be spoken only after a fade or after the
         ' sound ends, from other methods.

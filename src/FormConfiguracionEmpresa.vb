@@ -226,8 +226,8 @@ Public Class FormConfiguracionEmpresa
             End If
 
             If System.IO.File.Exists(rutaImagen) Then
-                Using originalStream As New MemoryStream(System.IO.File.ReadAllBytes(rutaImagen))
-                    pbPreviewLogo.Image = New Bitmap(System.Drawing.Image.FromStream(originalStream))
+                Using originalStream As New MemoryStream(System.IO.File.ReadAllBytes(rutaImagen)), originalImage As Image = System.Drawing.Image.FromStream(originalStream)
+                    pbPreviewLogo.Image = New Bitmap(originalImage)
                 End Using
             Else
                 pbPreviewLogo.Image = Nothing ' No hay logotipo personalizado y el recurso por defecto no es simplemente un file path

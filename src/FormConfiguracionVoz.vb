@@ -326,6 +326,7 @@ Public Class FormConfiguracionVoz
     Private Sub FormConfiguracionVoz_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         If _testSynthesizer IsNot Nothing Then
             _testSynthesizer.SpeakAsyncCancelAll()
+            _testSynthesizer.Dispose()
             _testSynthesizer = Nothing
             Console.WriteLine("Referencia a SpeechSynthesizer de prueba limpiada en FormClosing.")
         End If

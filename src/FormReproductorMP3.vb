@@ -896,12 +896,12 @@ Public Class FormReproductorMP3
     ''' <summary>
     ''' Draws the bar by hand: a light gray background, a blue fill whose width is Value divided by
     ''' Maximum times the area's width, and a one-pixel gray border. Value 50000 of 200000 across a
-    ''' 445-pixel area gives a 111-pixel fill. All sizes come from e.ClipRectangle, the region being
-    ''' repainted, and a Maximum of 0 draws no fill.
+    ''' 445-pixel area gives a 111-pixel fill. All sizes come from the whole client area, also when
+    ''' only part of it is repainted, and a Maximum of 0 draws no fill.
     ''' </summary>
     Private Sub pbProgreso_Paint(sender As Object, e As PaintEventArgs) Handles pbProgreso.Paint
         Dim g As Graphics = e.Graphics
-        Dim rect As Rectangle = e.ClipRectangle
+        Dim rect As Rectangle = pbProgreso.ClientRectangle
 
         Using backgroundBrush As New SolidBrush(Color.LightGray)
             g.FillRectangle(backgroundBrush, rect)

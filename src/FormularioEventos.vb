@@ -214,6 +214,12 @@ Public Class FormularioEventos
         ' Los controles se marcan individualmente sus eventos para detectar cambios.
     End Sub
 
+    Private Sub FormularioEventos_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ' A sound viewer still open closes with this form, so a later choice cannot change the
+        ' reminder already handed back.
+        If audiosViewer IsNot Nothing AndAlso Not audiosViewer.IsDisposed Then audiosViewer.Close()
+    End Sub
+
     Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
         Me.DialogResult = DialogResult.Cancel ' Indica que se cancelaron los cambios
         Me.Close()
