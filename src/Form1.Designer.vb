@@ -36,7 +36,7 @@ Partial Class Form1
         MenuItemEditar = New ToolStripMenuItem()
         MenuItemNuevo = New ToolStripMenuItem()
         MenuItemSalir = New ToolStripMenuItem()
-        ToolStripMenuItem6 = New ToolStripMenuItem()
+        DatosToolStripMenuItem = New ToolStripMenuItem()
         RegistrarToolStripMenuItem = New ToolStripMenuItem()
         EmpresaToolStripMenuItem = New ToolStripMenuItem()
         AudiosToolStripMenuItem = New ToolStripMenuItem()
@@ -161,7 +161,7 @@ Partial Class Form1
         MenuStrip1.Dock = DockStyle.None
         MenuStrip1.GripStyle = ToolStripGripStyle.Visible
         MenuStrip1.ImageScalingSize = New Size(20, 20)
-        MenuStrip1.Items.AddRange(New ToolStripItem() {ArchivosToolStripMenuItem, ToolStripMenuItem6, AvisoInmediatoToolStripMenuItem, ReproductorMP3ToolStripMenuItem})
+        MenuStrip1.Items.AddRange(New ToolStripItem() {ArchivosToolStripMenuItem, DatosToolStripMenuItem, AvisoInmediatoToolStripMenuItem, ReproductorMP3ToolStripMenuItem})
         MenuStrip1.Location = New Point(12, 77)
         MenuStrip1.Name = "MenuStrip1"
         MenuStrip1.Padding = New Padding(2, 2, 0, 2)
@@ -210,16 +210,16 @@ Partial Class Form1
         MenuItemSalir.Size = New Size(213, 22)
         MenuItemSalir.Text = "Salir"
         ' 
-        ' ToolStripMenuItem6
+        ' DatosToolStripMenuItem
         ' 
-        ToolStripMenuItem6.BackColor = Color.Silver
-        ToolStripMenuItem6.BackgroundImageLayout = ImageLayout.None
-        ToolStripMenuItem6.DropDownItems.AddRange(New ToolStripItem() {RegistrarToolStripMenuItem, EmpresaToolStripMenuItem, AudiosToolStripMenuItem, GestionDeVocesToolStripMenuItem, MenuItemAcercaDe})
-        ToolStripMenuItem6.Font = New Font("Arial Rounded MT Bold", 12F, FontStyle.Regular, GraphicsUnit.Point, CByte(0))
-        ToolStripMenuItem6.ForeColor = SystemColors.ControlText
-        ToolStripMenuItem6.Name = "ToolStripMenuItem6"
-        ToolStripMenuItem6.Size = New Size(67, 22)
-        ToolStripMenuItem6.Text = "Datos"
+        DatosToolStripMenuItem.BackColor = Color.Silver
+        DatosToolStripMenuItem.BackgroundImageLayout = ImageLayout.None
+        DatosToolStripMenuItem.DropDownItems.AddRange(New ToolStripItem() {RegistrarToolStripMenuItem, EmpresaToolStripMenuItem, AudiosToolStripMenuItem, GestionDeVocesToolStripMenuItem, MenuItemAcercaDe})
+        DatosToolStripMenuItem.Font = New Font("Arial Rounded MT Bold", 12F, FontStyle.Regular, GraphicsUnit.Point, CByte(0))
+        DatosToolStripMenuItem.ForeColor = SystemColors.ControlText
+        DatosToolStripMenuItem.Name = "DatosToolStripMenuItem"
+        DatosToolStripMenuItem.Size = New Size(67, 22)
+        DatosToolStripMenuItem.Text = "Datos"
         ' 
         ' RegistrarToolStripMenuItem
         ' 
@@ -420,7 +420,7 @@ Partial Class Form1
     Friend WithEvents MenuItemNuevo As ToolStripMenuItem
     Friend WithEvents MenuItemAbrir As ToolStripMenuItem
     Friend WithEvents MenuItemSalir As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
+    Friend WithEvents DatosToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents EmpresaToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents lblPlantillaActual As Label
     Friend WithEvents Label1 As Label

@@ -534,10 +534,10 @@ Public Class Form1
                 ' Ajustar las horas de los eventos de pruebas si la lista se ha cargado correctamente
                 If _listaEventos IsNot Nothing AndAlso _listaEventos.Count > 0 Then
                     ' Esta línea de código es igual al reloj del formulario
-                    Dim horaActualQuePasaACargarLPlantilla As DateTime = DateTime.Now
+                    Dim horaCargaPlantilla As DateTime = DateTime.Now
 
                     ' Convierte la hora actual (con segundos y milisegundos) en una hora "redonda" hh:mm:00
-                    Dim baseTiempoParaAjustarPlantillaPruebas As DateTime = New DateTime(horaActualQuePasaACargarLPlantilla.Year, horaActualQuePasaACargarLPlantilla.Month, horaActualQuePasaACargarLPlantilla.Day, horaActualQuePasaACargarLPlantilla.Hour, horaActualQuePasaACargarLPlantilla.Minute, 0)
+                    Dim baseTiempoParaAjustarPlantillaPruebas As DateTime = New DateTime(horaCargaPlantilla.Year, horaCargaPlantilla.Month, horaCargaPlantilla.Day, horaCargaPlantilla.Hour, horaCargaPlantilla.Minute, 0)
 
                     ' Sumamos 1 minuto a la hora base. Eso nos da el tiempo del primer evento
                     ' Después, el resto de los eventos empezarán a ejecutarse a partir de ahí
@@ -679,7 +679,7 @@ Public Class Form1
             RegistrarToolStripMenuItem.Visible = True
 
             ' Los ítems subordinados del menú "Datos" deben seguir siendo accesibles en modo No Activado
-            ToolStripMenuItem6.Enabled = True
+            DatosToolStripMenuItem.Enabled = True
 
             ' Label con el estado de activación (NO ACTIVADO)
             lblEstadoActivacion.Text = "Estado: NO ACTIVADO (Funcionalidad limitada)"
@@ -1344,30 +1344,30 @@ Public Class Form1
                 ' SpeechSynthesizer accepts a Rate from -10 to 10 and a Volume from 0 to 100. A
                 ' stored value outside these ranges throws ArgumentOutOfRangeException, which the
                 ' Catch turns into ending the event.
-                Dim chequeaRateVoicePlantilla As Integer = CType(My.Settings.VelocidadVozTTS, Integer)
-                Dim chequeavolumeVoicePlantilla As Integer = CType(My.Settings.VolumenVozTTS, Integer)
-                Dim chequeatoneVoicePlantilla As Integer = CType(My.Settings.TonoVozTTS, Integer)
+                Dim velocidadVoz As Integer = CType(My.Settings.VelocidadVozTTS, Integer)
+                Dim volumenVoz As Integer = CType(My.Settings.VolumenVozTTS, Integer)
+                Dim tonoVoz As Integer = CType(My.Settings.TonoVozTTS, Integer)
 
                 ' Aplicar la configuración a la voz
-                _speechSynthesizer.Rate = chequeaRateVoicePlantilla
-                _speechSynthesizer.Volume = chequeavolumeVoicePlantilla
+                _speechSynthesizer.Rate = velocidadVoz
+                _speechSynthesizer.Volume = volumenVoz
 
                 ' Construir un String formateado SSML con el tono seleccionado
-                Dim toneVoicePlantilla As String = $"{chequeatoneVoicePlantilla:+0;-0;0}st" ' Asume que el tono se ajusta en semitonos (st)
+                Dim pitchValueSsml As String = $"{tonoVoz:+0;-0;0}st" ' Asume que el tono se ajusta en semitonos (st)
 
                 ' Obtener el idioma actual de la voz seleccionada o sintetizador
-                Dim currentVoice As String = "es-ES" ' Idioma por defecto si no se puede obtener
+                Dim cultureForSsml As String = "es-ES" ' Idioma por defecto si no se puede obtener
                 ' xml:lang takes the culture of the selected voice, for example es-ES, so the SSML
                 ' document's language matches the voice; es-ES is used when no culture is
                 ' available. The pitch was built as semitones: a stored tone of 2 gives
                 ' pitch='+2st', and -3 gives '-3st'.
                 If _speechSynthesizer.Voice IsNot Nothing AndAlso _speechSynthesizer.Voice.Culture IsNot Nothing Then
-                    currentVoice = _speechSynthesizer.Voice.Culture.Name
+                    cultureForSsml = _speechSynthesizer.Voice.Culture.Name
                 End If
 
                 ' Mensaje de voz TTS que leerá el Sinth
-                Dim ssmlString As String = $"<speak version='1.0' xmlns='http://www.w3.org/2001/10/synthesis' xml:lang='{currentVoice}'>" &
-                                   $"<prosody pitch='{toneVoicePlantilla}'>{SecurityElement.Escape(_currentEventToPlay.Mensaje)}</prosody>" &
+                Dim ssmlString As String = $"<speak version='1.0' xmlns='http://www.w3.org/2001/10/synthesis' xml:lang='{cultureForSsml}'>" &
+                                   $"<prosody pitch='{pitchValueSsml}'>{SecurityElement.Escape(_currentEventToPlay.Mensaje)}</prosody>" &
                                    $"</speak>"
 
                 ' The message is XML-escaped before it goes inside the SSML, so text such as
@@ -1531,24 +1531,24 @@ Public Class Form1
     Private Sub AplicarConfiguracionVozTTS()
 
         ' Aplica la configuración de voz desde My.Settings
-        Dim tipoVozActiveTemplatePlantilla As String = My.Settings.VozTTSSeleccionada
-        Dim languageCultureTemplatePlantilla As String = My.Settings.VozTTSCulturaSeleccionada
-        Dim chequeaRateVoicePlantilla As Integer = CType(My.Settings.VelocidadVozTTS, Integer)
-        Dim chequeavolumeVoicePlantilla As Integer = CType(My.Settings.VolumenVozTTS, Integer)
+        Dim nombreVozGuardada As String = My.Settings.VozTTSSeleccionada
+        Dim culturaVozGuardada As String = My.Settings.VozTTSCulturaSeleccionada
+        Dim velocidadVoz As Integer = CType(My.Settings.VelocidadVozTTS, Integer)
+        Dim volumenVoz As Integer = CType(My.Settings.VolumenVozTTS, Integer)
 
 
         If _speechSynthesizer IsNot Nothing Then
             ' Intenta seleccionar la voz guardada. Si falla o no se encuentra, usa la cultura.
             ' Si tampoco se encuentra, usa el default del sistema o de .NET.
             Try
-                If Not String.IsNullOrEmpty(tipoVozActiveTemplatePlantilla) AndAlso Not String.IsNullOrEmpty(languageCultureTemplatePlantilla) Then
+                If Not String.IsNullOrEmpty(nombreVozGuardada) AndAlso Not String.IsNullOrEmpty(culturaVozGuardada) Then
                     ' CultureInfo throws for an unknown culture name. That exception, like
                     ' SelectVoice failing for a voice that is not installed, lands in the outer
                     ' Catch and falls back to the default voice.
-                    Dim preferredCulture As New Globalization.CultureInfo(languageCultureTemplatePlantilla)
+                    Dim preferredCulture As New Globalization.CultureInfo(culturaVozGuardada)
 
                     ' Intentar seleccionar por nombre exacto
-                    _speechSynthesizer.SelectVoice(tipoVozActiveTemplatePlantilla)
+                    _speechSynthesizer.SelectVoice(nombreVozGuardada)
 
                     ' Verificar si la cultura de la voz seleccionada coincide, si no, intentar buscar por cultura
                     If Not _speechSynthesizer.Voice.Culture.Name.Equals(preferredCulture.Name, StringComparison.OrdinalIgnoreCase) Then
@@ -1575,8 +1575,8 @@ Public Class Form1
 
             ' Verificar si la voz se seleccionó correctamente para asignar el Rate y Volume
             If _speechSynthesizer.Voice IsNot Nothing Then
-                _speechSynthesizer.Rate = chequeaRateVoicePlantilla
-                _speechSynthesizer.Volume = chequeavolumeVoicePlantilla
+                _speechSynthesizer.Rate = velocidadVoz
+                _speechSynthesizer.Volume = volumenVoz
             End If
         End If
 
@@ -2291,19 +2291,19 @@ Public Class Form1
             End If
 
             ' Tono de la voz (prosodia SSML)
-            Dim toneVoicePlantilla As String = $"{_currentAlertVoiceTone:+0;-0;0}st"
+            Dim pitchValueSsml As String = $"{_currentAlertVoiceTone:+0;-0;0}st"
 
             ' Idioma de la voz seleccionada
-            Dim currentVoice As String = "es-ES"
+            Dim cultureForSsml As String = "es-ES"
             ' xml:lang follows the chosen voice's culture, with es-ES as the fallback. The pitch
             ' is the stored tone in semitones, so -2 becomes '-2st'.
             If _miSpeechSynthesizerAlerta.Voice IsNot Nothing AndAlso _miSpeechSynthesizerAlerta.Voice.Culture IsNot Nothing Then
-                currentVoice = _miSpeechSynthesizerAlerta.Voice.Culture.Name
+                cultureForSsml = _miSpeechSynthesizerAlerta.Voice.Culture.Name
             End If
 
             ' Cadena SSML con la prosodia para el TTS
-            Dim xmlDeTextoVoz As String = $"<speak version='1.0' xmlns='http://www.w3.org/2001/10/synthesis' xml:lang='{currentVoice}'>" &
-                                    $"<prosody pitch='{toneVoicePlantilla}'>{SecurityElement.Escape(_currentAlertSpokenText)}</prosody>" &
+            Dim xmlDeTextoVoz As String = $"<speak version='1.0' xmlns='http://www.w3.org/2001/10/synthesis' xml:lang='{cultureForSsml}'>" &
+                                    $"<prosody pitch='{pitchValueSsml}'>{SecurityElement.Escape(_currentAlertSpokenText)}</prosody>" &
                                     "</speak>" ' prosody pitch es el tono que aplica; el rate lo aplica la propiedad nativa del sintetizador
 
             ' ======= Comentarios necesarios

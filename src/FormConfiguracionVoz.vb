@@ -62,12 +62,12 @@ Public Class FormConfiguracionVoz
             For Each v As InstalledVoice In _testSynthesizer.GetInstalledVoices()
                 If v.Enabled Then
                     ' El proveedor (v.VoiceInfo.Vendor) ya no se añade al string del ComboBox
-                    Dim Name As String = v.VoiceInfo.Name
-                    Dim Culture As String = v.VoiceInfo.Culture.DisplayName
+                    Dim voiceName As String = v.VoiceInfo.Name
+                    Dim cultureDisplayName As String = v.VoiceInfo.Culture.DisplayName
                     ' Display text is the voice name followed by its culture in parentheses, e.g.
                     ' a voice "Voz" with culture "Spanish (Spain)" shows as "Voz (Spanish
                     ' (Spain))". The saved-voice lookup relies on the "Name (" prefix.
-                    cbVocesDisponibles.Items.Add($"{Name} ({Culture})")
+                    cbVocesDisponibles.Items.Add($"{voiceName} ({cultureDisplayName})")
                     _availableVoices.Add(v.VoiceInfo)
                     vocesEncontradas = True
                 End If

@@ -156,8 +156,8 @@ Public Class FormularioAvisoInmediato
 
         ' The four voice settings are read at send time, so changes saved elsewhere apply to the
         ' next announcement. They are passed in exactly this order.
-        Dim volAudio As Integer = CInt(My.Settings.VelocidadVozTTS)
-        Dim volveVoz As Integer = CInt(My.Settings.VolumenVozTTS)
+        Dim velocidadVoz As Integer = CInt(My.Settings.VelocidadVozTTS)
+        Dim volumenVoz As Integer = CInt(My.Settings.VolumenVozTTS)
         Dim tonoVoz As Integer = My.Settings.TonoVozTTS
         Dim nombreVozSeleccionada As String = My.Settings.VozTTSSeleccionada
 
@@ -167,7 +167,7 @@ Public Class FormularioAvisoInmediato
         If _mainForm IsNot Nothing Then
             ' Playback and speech happen entirely in the main window. This window only supplies
             ' the full clip path, the final text and the settings.
-            _mainForm.ReproducirAvisoInmediatoDesdeFormulario(_rutaAudioSeleccionado, textoAEnviar, volAudio, volveVoz, tonoVoz, nombreVozSeleccionada)
+            _mainForm.ReproducirAvisoInmediatoDesdeFormulario(_rutaAudioSeleccionado, textoAEnviar, velocidadVoz, volumenVoz, tonoVoz, nombreVozSeleccionada)
         Else
             MessageBox.Show("Error crítico: No se pudo obtener la referencia al formulario principal (Form1). El aviso no se puede reproducir.", "Error de Referencia", MessageBoxButtons.OK, MessageBoxIcon.Error)
             HabilitarControlesReproduccion()
