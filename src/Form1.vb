@@ -733,7 +733,7 @@ Public Class Form1
                 ' because & treats Nothing as empty text. ActualizarEventosHoyUI and Timer1_Tick
                 ' strip the prefix again for display, so it is heard but not shown.
                 Dim PrefijoTextosRutinaPruebas As String = "Esto es una prueba de AvisosPro. "
-                Console.WriteLine($"DEBUG: Modificando texto TTS con prefijo de PRUEBA para todos los eventos.")
+                Console.WriteLine("DEBUG: Modificando texto TTS con prefijo de PRUEBA para todos los eventos.")
                 For Each evento As Eventos In _listaEventos
                     ' Aplicar el prefijo a todos los eventos de la plantilla de pruebas
                     If Not String.IsNullOrEmpty(evento.Mensaje) OrElse Not String.IsNullOrEmpty(evento.RutaSonido) Then
@@ -992,7 +992,7 @@ Public Class Form1
             _eventosDisparadosHoy.Clear()
             _fechaUltimaComprobacion = ahora.Date
             ActualizarEventosHoyUI()
-            Console.WriteLine($"DEBUG: Timer1_Tick - Reinicio de día, eventos disparados borrados.")
+            Console.WriteLine("DEBUG: Timer1_Tick - Reinicio de día, eventos disparados borrados.")
         End If
 
         Dim diaDeLaSemana = ahora.DayOfWeek
@@ -1346,7 +1346,7 @@ Public Class Form1
                 ' Catch turns into ending the event.
                 Dim velocidadVoz As Integer = CType(My.Settings.VelocidadVozTTS, Integer)
                 Dim volumenVoz As Integer = CType(My.Settings.VolumenVozTTS, Integer)
-                Dim tonoVoz As Integer = CType(My.Settings.TonoVozTTS, Integer)
+                Dim tonoVoz As Integer = My.Settings.TonoVozTTS
 
                 ' Aplicar la configuración a la voz
                 _speechSynthesizer.Rate = velocidadVoz
@@ -1368,7 +1368,7 @@ Public Class Form1
                 ' Mensaje de voz TTS que leerá el Sinth
                 Dim ssmlString As String = $"<speak version='1.0' xmlns='http://www.w3.org/2001/10/synthesis' xml:lang='{cultureForSsml}'>" &
                                    $"<prosody pitch='{pitchValueSsml}'>{SecurityElement.Escape(_currentEventToPlay.Mensaje)}</prosody>" &
-                                   $"</speak>"
+                                   "</speak>"
 
                 ' The message is XML-escaped before it goes inside the SSML, so text such as
                 ' "Tallas S & M" is sent as "Tallas S &amp; M" without breaking the markup.
@@ -1815,7 +1815,7 @@ Public Class Form1
         End If
 
         ' Actualiza el título del Form1 principal (siempre fijo)
-        Me.Text = $"AvisosPro DALSARA"
+        Me.Text = "AvisosPro DALSARA"
 
         ' Itera sobre todos los formularios que están actualmente abiertos para actualizarlos
         For Each openForm As Form In Application.OpenForms

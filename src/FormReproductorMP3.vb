@@ -907,12 +907,12 @@ Public Class FormReproductorMP3
             g.FillRectangle(backgroundBrush, rect)
         End Using
 
-        Dim progressPercentage As Integer = 0
+        Dim progressWidth As Integer = 0
         If pbProgreso.Maximum > 0 Then
-            progressPercentage = CInt((CDbl(pbProgreso.Value) / pbProgreso.Maximum) * rect.Width)
+            progressWidth = CInt(pbProgreso.Value / pbProgreso.Maximum * rect.Width)
         End If
 
-        Dim progressRect As New Rectangle(rect.X, rect.Y, progressPercentage, rect.Height)
+        Dim progressRect As New Rectangle(rect.X, rect.Y, progressWidth, rect.Height)
         Using progressBrush As New SolidBrush(Color.DodgerBlue)
             g.FillRectangle(progressBrush, progressRect)
         End Using
@@ -1253,7 +1253,7 @@ Public Class FormReproductorMP3
         End If
 
         ' Calcular el _volumeStep para que el fade dure _FADE_DURATION_MS total
-        Dim volumeRange As Single = Math.Abs(CSng(_targetFadeVolume - _currentFadeVolume))
+        Dim volumeRange As Single = Math.Abs(_targetFadeVolume - _currentFadeVolume)
         Dim totalSteps As Single = CSng(_FADE_DURATION_MS) / FadeTimer.Interval
         If totalSteps = 0 Then ' Asegura que totalSteps no sea 0 para evitar división por cero
             totalSteps = 1
