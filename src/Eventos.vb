@@ -47,7 +47,7 @@ Public Class Eventos
         Me.Hora = DateTime.Now.TimeOfDay
     End Sub
 
-    ' <<<--- CONSTRUCTOR DE COPIA: Crea una nueva instancia a partir de un objeto existente --->>>
+    ' Constructor de copia: crea una nueva instancia a partir de un objeto existente
     Public Sub New(ByVal source As Eventos)
         ' Inicializa la lista para evitar que sea Nothing si source la tiene vacía
         Me.DiasSemana = New List(Of DayOfWeek)

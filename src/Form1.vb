@@ -88,7 +88,7 @@ Public Class Form1
     ''' </summary>
     Private _fechaUltimaComprobacion As Date = Date.MinValue
 
-    ' #1. AvisoProcedimiento para la cola de audios y control de reproducción (Híbrido)
+    ' Cola de audios y control de reproducción (Híbrido)
     Private _audioQueue As New Queue(Of Eventos)()
     ''' <summary>
     ''' True from the moment ProcessAudioQueue dequeues an event until its speech completes or a
@@ -119,7 +119,7 @@ Public Class Form1
     Private _originalMensajeEventoForeColor As Color ' Color original del Label lblMensajeEvento
     Private _originalMensajeEventoFont As Font ' Fuente original del Label lblMensajeEvento
 
-    ' #2. Control del Timer para restaurar la UI
+    ' Control del Timer para restaurar la UI
     Private WithEvents _avisoVisualTimer As New Windows.Forms.Timer()
 
     ' Estado de la ventana antes del evento para restaurarla
@@ -250,8 +250,8 @@ Public Class Form1
         LiberarLogoPrincipal() ' Liberar cualquier recurso de imagen antes de asignar una nueva
 
         ' Intentar cargar el logo por defecto (AvisosPro.png)
-        ' Asume que tu archivo AvisosPro.png está configurado en Resources.resx
-        ' como un recurso (por ejemplo, con el nombre "AvisosPro" y tipo Bitmap/Imagen).
+        ' El archivo AvisosPro.png está configurado en Resources.resx
+        ' como el recurso "AvisosPro", de tipo Bitmap.
         Try
             Panel1.BackgroundImage = My.Resources.AvisosPro ' Esto cargará el logo por defecto
             Panel1.BackgroundImageLayout = ImageLayout.Stretch
@@ -276,7 +276,7 @@ Public Class Form1
 
 #Region "Funciones para Gestión de Modos"
 
-    ' Nueva función para mostrar el formulario de registro
+    ' Muestra el formulario de registro
     Private Sub ShowRegistrationForm()
         ' Modal variant of registration. The Using variable has the same name as the field and
         ' hides it inside this block, so the field used by RegistrarToolStripMenuItem_Click is
@@ -332,7 +332,7 @@ Public Class Form1
         End If
     End Sub
 
-    ' Nuevo manejador para el evento FormClosed del formulario de registro
+    ' Manejador para el evento FormClosed del formulario de registro
     Private Sub frmRegistro_FormClosed(sender As Object, e As FormClosedEventArgs)
         ' The sender is the registration form that has just closed. If its ActivacionExitosa is
         ' False, nothing in this handler runs, so closing without activating leaves the demo state
@@ -436,7 +436,7 @@ Public Class Form1
         ' Cargar el estado de activación desde la configuración
         _isProgramActivated = My.Settings.IsProgramActivated
 
-        '#MODIFICACIÓN: Posicionar la ventana para centrar horizontalmente y cerca de arriba
+        ' Posicionar la ventana para centrar horizontalmente y cerca de arriba
         Dim screenWidth As Integer = My.Computer.Screen.WorkingArea.Width
         Dim formWidth As Integer = Me.Width
         ' Centres the window horizontally on the primary screen's working area. Example: a working
@@ -580,7 +580,7 @@ Public Class Form1
             End If
         End If
 
-        ' Nueva llamada para manejar el estado de activación y la interfaz
+        ' Maneja el estado de activación y la interfaz
         ' (ApplyActivationState() ya se encarga de los menús/elementos del Form1)
         ApplyActivationState()
 
@@ -595,7 +595,7 @@ Public Class Form1
     ''' sounds and Activo stay as the template defines them.
     ''' </summary>
     Public Sub AjustarHorasPlantillaPruebas(eventosCargados As List(Of Eventos), T_Base As DateTime)
-        ' La validación inicial es una buena práctica que ya tenías.
+        ' Validación inicial.
         If eventosCargados Is Nothing OrElse eventosCargados.Count = 0 Then Return
 
         ' Convertimos la hora de la T_Base a un string una sola vez para eficiencia.
@@ -625,7 +625,7 @@ Public Class Form1
             ' Asignamos la nueva hora al evento.
             evento.Hora = horaEventoDemo.TimeOfDay
 
-            ' *** AHORA UTILIZAMOS  EL TEXTO TTS PERSONALIZADO DE PRUEBAS
+            ' Texto TTS personalizado de pruebas
             If i = 0 Then
                 ' Usaremos el primer aviso para anunciar la hora base para el usuario.
                 evento.Mensaje = $"Esto es una prueba de AvisosPro. La secuencia de demo comienza a las {horaBaseParaMensajeTTS}. {textoPersonalizado}"
@@ -801,7 +801,7 @@ Public Class Form1
         Dim anchoMaximoEventos As Integer = 0
 
         If eventosDeHoy.Count = 0 Then
-            ' CAMBIO: Lógica para restaurar el mensaje del evento si el contador se activó
+            ' Restaurar el mensaje del evento si el contador se activó
             If lblMensajeEvento.ForeColor <> _originalMensajeEventoForeColor Then
                 ' When the label still has the event styling, only its colour and font are
                 ' restored and its text is kept. A later call sets the "none" text once the colour
@@ -1000,7 +1000,7 @@ Public Class Form1
 
         ' Manejar el caso en que no haya eventos o la plantilla esté vacía
         If _listaEventos Is Nothing OrElse _listaEventos.Count = 0 Then
-            ' CAMBIO: Restaurar el mensaje si el contador se activó
+            ' Restaurar el mensaje si el contador se activó
             If lblMensajeEvento.ForeColor <> _originalMensajeEventoForeColor Then
                 RestaurarMensajeEventoUI()
             Else
@@ -1516,7 +1516,7 @@ Public Class Form1
     ''' place.
     ''' </summary>
     Private Sub RestaurarMensajeEventoUI()
-        ' CAMBIO: Restaurar solo el color de fuente y el estilo de la letra, no el texto
+        ' Restaurar solo el color de fuente y el estilo de la letra, no el texto
         lblMensajeEvento.ForeColor = _originalMensajeEventoForeColor
         lblMensajeEvento.Font = _originalMensajeEventoFont ' Restaurar también la fuente original
     End Sub
@@ -1744,7 +1744,7 @@ Public Class Form1
         End If
     End Sub
 
-    ' Nuevo método para cargar el logo principal, sea personalizado o por defecto
+    ' Carga el logo principal, sea personalizado o por defecto
     Private Sub CargarLogoPrincipalEnPanel()
         ' Shows the custom logo when the setting points to an existing file, and the built-in
         ' resource otherwise. Any load failure falls back to the resource; if that also fails, the
@@ -1764,8 +1764,8 @@ Public Class Form1
                 End Using
             Else
                 ' Si no hay logo personalizado o el archivo no existe, cargar el logo por defecto (AvisosPro.png)
-                ' Asume que tu archivo AvisosPro.png está configurado en Resources.resx
-                ' como un recurso (por ejemplo, con el nombre "AvisosPro" y tipo Bitmap/Imagen).
+                ' El archivo AvisosPro.png está configurado en Resources.resx
+                ' como el recurso "AvisosPro", de tipo Bitmap.
                 Panel1.BackgroundImage = My.Resources.AvisosPro ' Cargar el logo por defecto
             End If
 

@@ -109,7 +109,7 @@ Public Class FormAudiosViewer
                     lvItem.SubItems.Add(duration) ' Duración del audio
                     ' Play and Select read the path back from Tag, so the displayed name is never
                     ' used to find the file.
-                    lvItem.Tag = fileInfo.FullName ' <--- ¡IMPORTANTE: Guardamos la ruta completa en el Tag!
+                    lvItem.Tag = fileInfo.FullName ' Guardamos la ruta completa en el Tag
                     lvAudios.Items.Add(lvItem)
                 End If
             Next

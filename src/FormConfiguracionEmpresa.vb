@@ -43,8 +43,7 @@ Public Class FormConfiguracionEmpresa
     ' Campo local para almacenar el estado de activación pasado por el constructor
     Private _isProgramActivatedLocal As Boolean
 
-    ' --- MODIFICACIÓN CLAVE DEL CONSTRUCTOR ---
-    ' Debe aceptar el parámetro isProgramActivated desde el código donde el IDE esté llamando.
+    ' El constructor recibe el estado de activación desde Form1.
     Public Sub New(ByVal isProgramActivated As Boolean)
 
         ' Initialize UI components
@@ -69,7 +68,7 @@ Public Class FormConfiguracionEmpresa
         ' --- CONFIGURAR MAXLENGTH DEL TEXTBOX DEL NOMBRE DE EMPRESA ---
         txtNombreEmpresa.MaxLength = 40 ' Establece el límite de caracteres
 
-        ' --- NUEVO: Inicializar el sintetizador de voz para la prueba ---
+        ' --- Inicializar el sintetizador de voz para la prueba ---
         _testSynthesizer = New SpeechSynthesizer()
         ' The synthesizer speaks to the default audio device; FormClosing cancels any pending
         ' speech and disposes it.

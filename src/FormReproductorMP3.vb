@@ -62,7 +62,7 @@ Public Class FormReproductorMP3
     ''' </summary>
     Private OriginalVolume As Integer = 50
 
-    'NUEVO: Variables para el sistema de Fade Out/In
+    ' Variables para el sistema de Fade Out/In
     Private WithEvents FadeTimer As New Timer()
     ''' <summary>
     ''' Kept as Single so fractional steps accumulate. Fading from 55 to 10 gives a step of 1.5, and
@@ -95,7 +95,7 @@ Public Class FormReproductorMP3
     ''' </summary>
     Private Const DUCKED_VOLUME_LEVEL As Integer = 10 ' Volumen reducido durante las alertas
 
-    'NUEVO: Evento para notificar al Form1 que el Fade Out ha terminado
+    ' Evento para notificar al Form1 que el Fade Out ha terminado
     Public Event MusicFadeOutCompleted()
 
     ' Enumeración para los modos de reproducción
@@ -126,7 +126,7 @@ Public Class FormReproductorMP3
     ''' </summary>
     Private _playNextSongAfterEnded As Boolean = False
 
-    ' NUEVAS VARIABLES PARA EL LÍMITE DE 30 SEGUNDOS
+    ' Variables para el límite de 30 segundos
     Private WithEvents ThirtySecondTimer As New Timer()
     ''' <summary>
     ''' The negation of the registration flag passed to the constructor or to
@@ -160,7 +160,7 @@ Public Class FormReproductorMP3
     End Sub
 
 
-    ' 1. Constructor modificado para aceptar el estado de registro
+    ' Constructor que acepta el estado de registro
     Public Sub New(ByVal isProgramRegistered As Boolean)
         InitializeComponent()
 
@@ -170,7 +170,7 @@ Public Class FormReproductorMP3
         ' interval changes the number of steps but not the total fade time.
         FadeTimer.Interval = 50 ' Intervalo para el fade, para movimientos suaves
 
-        ' NUEVO: Inicializar el ThirtySecondTimer
+        ' Inicializar el ThirtySecondTimer
         ThirtySecondTimer.Interval = 1000 ' Se dispara cada segundo para chequear el tiempo de reproducción
 
         ' --- LÓGICA CENTRALIZADA DE LÍMITE DE 30 SEGUNDOS BASADA EN EL ESTADO DE REGISTRO PASADO ---
@@ -184,7 +184,7 @@ Public Class FormReproductorMP3
         ' --- FIN DE LA LÓGICA ---
     End Sub
 
-    ' 2. NUEVO: Sub public para actualizar el estado de registro cuando cambia en vivo
+    ' Actualiza el estado de registro cuando cambia en vivo
     Public Sub UpdateRegistrationStatus(ByVal isProgramRegistered As Boolean)
         ' Used when the registration state changes while the window is open. Unlike the
         ' constructor path, it shows no dialog.
@@ -221,7 +221,7 @@ Public Class FormReproductorMP3
             If lblModoPrueba IsNot Nothing Then
                 lblModoPrueba.Text = "Reproductor MP3 en Modo de Prueba - 30' "
                 lblModoPrueba.Visible = True
-                lblModoPrueba.ForeColor = Color.Red ' NUEVO: Establecer el color rojo
+                lblModoPrueba.ForeColor = Color.Red ' Establecer el color rojo
             End If
             Console.WriteLine("DEBUG: Reproductor MP3 - Label actualizado a 'Modo de Prueba'.")
         Else
@@ -286,7 +286,7 @@ Public Class FormReproductorMP3
                 btnRepetirCancion.Enabled = True
             End If
 
-            ' NUEVO: Establece la apariencia inicial de los botones de modo de reproducción
+            ' Establece la apariencia inicial de los botones de modo de reproducción
             SetPlaybackModeButtonStates()
 
             ' The slider, the player and OriginalVolume all start at 50. The first fade-in after
@@ -623,7 +623,7 @@ Public Class FormReproductorMP3
                 ' 30 seconds.
                 IsManualStop = False ' La parada la forzó el límite, no el usuario.
 
-                ' NUEVO: Lógica para pasar a la siguiente canción o limpiar si la lista estuviera vacía
+                ' Lógica para pasar a la siguiente canción o limpiar si la lista estuviera vacía
                 If ListaArchivos.Count > 0 Then
                     PlayNextSong()
                 Else
@@ -1347,7 +1347,7 @@ Public Class FormReproductorMP3
         End Select
     End Sub
 
-    ' 3. NUEVOS MÉTODOS: Obtener el prefijo de los recursos de los botones
+    ' Obtener el prefijo de los recursos de los botones
     Private Function GetResourceNamePrefix(btnName As String) As String
         ' Maps a button's Name to the prefix of its images in the resources. The handlers append
         ' "_up", "_hover" or "_down", so btnCerrar on hover looks up "btn_Cerrar_hover". Any other
@@ -1364,7 +1364,7 @@ Public Class FormReproductorMP3
         End Select
     End Function
 
-    ' 4. NUEVOS MÉTODOS: Controladores de eventos para alternar las imágenes
+    ' Controladores de eventos para alternar las imágenes
     ' Maneja el evento MouseEnter de los botones funcionales y cambia la imagen de fondo a la versión "hover".
     Private Sub BotonesFuncionales_MouseEnter(sender As Object, e As EventArgs) Handles btnCargarArchivos.MouseEnter,
                                                                                        btnMinimizar.MouseEnter,
