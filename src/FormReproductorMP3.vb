@@ -476,12 +476,8 @@ Public Class FormReproductorMP3
 
             ' The list is searched by full path, which ListaArchivos holds in the list box's order,
             ' so with C:\A\x.mp3 and C:\B\x.mp3 both loaded, playing the second selects item 1.
-            For i As Integer = 0 To lbListaReproduccion.Items.Count - 1
-                If ListaArchivos(i) = filePath Then
-                    lbListaReproduccion.SelectedIndex = i
-                    Exit For
-                End If
-            Next
+            Dim indice As Integer = ListaArchivos.IndexOf(filePath)
+            If indice >= 0 Then lbListaReproduccion.SelectedIndex = indice
 
         Catch ex As Exception
             ' On failure the user is told, and the window drops to the empty state. ListaArchivos
@@ -1026,12 +1022,8 @@ Public Class FormReproductorMP3
                 ' The same selection by full path as in PlaySong. It is needed here because the
                 ' auto-advance path never runs PlaySong, and the SelectedIndexChanged it raises
                 ' updates CancionActual.
-                For i As Integer = 0 To lbListaReproduccion.Items.Count - 1
-                    If ListaArchivos(i) = AxWindowsMediaPlayer1.URL Then
-                        lbListaReproduccion.SelectedIndex = i
-                        Exit For
-                    End If
-                Next
+                Dim indice As Integer = ListaArchivos.IndexOf(AxWindowsMediaPlayer1.URL)
+                If indice >= 0 Then lbListaReproduccion.SelectedIndex = indice
 
             Case WMPLib.WMPPlayState.wmppsPaused
                 Console.WriteLine("DEBUG: Reproductor MP3 - Estado: Paused.")
